@@ -470,6 +470,11 @@ Partial Public Class QSO_List
 
             ChkListening.ForeColor = Color.Black
 
+            ' Closing the port ends the waiting Receive, so the port is free for the next check.
+            Dim udpClient As UdpClient = receivingUdpClient
+            receivingUdpClient = Nothing
+            If udpClient IsNot Nothing Then udpClient.Close()
+
             ' Unchecking aborts the receive thread only while it is still running.
             If (Not (Me.ThreadReceive) Is Nothing) Then
                 If (Me.ThreadReceive.IsAlive = True) Then

@@ -408,6 +408,9 @@ Partial Public Class QSO_List
     End Sub
 
     Public Sub NewInitialize()
+        ' Unchecking ChkListening closes the port and clears receivingUdpClient; then no new thread
+        ' is started.
+        If receivingUdpClient Is Nothing Then Exit Sub
         LblReceive.Text = "Thread reinitialized"
         ThreadReceive = New Threading.Thread(AddressOf ReceiveMessages)
         ThreadReceive.Start()
@@ -633,6 +636,50 @@ Partial Public Class QSO_List
             End If
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Stores the contact that pilih_data read: status_data 0 adds it, 1 (contactreplace) replaces
+    ''' the contact stored at its time, 2 (contactdelete) removes it. The list is then refreshed on
+    ''' the window's thread.
+    ''' </summary>
+    Public Sub Add_Listen()
+        Dim qso_time As Date = DateTime.ParseExact(datetime_, "yyyyMMddHHmmss", Globalization.CultureInfo.InvariantCulture)
+        Using cn As New SQLiteConnection(cnString)
+            cn.Open()
+            Dim cmd As New SQLiteCommand(cn)
+            cmd.Parameters.AddWithValue("@date_qso", datetime_)
+            cmd.Parameters.AddWithValue("@callsign", call_.ToUpper)
+            If status_data = 1 Then
+                cmd.CommandText = "DELETE FROM qso_" & my_call_act & " WHERE date_qso = @date_qso"
+                cmd.ExecuteNonQuery()
+            End If
+            If status_data = 2 Then
+                cmd.CommandText = "DELETE FROM qso_" & my_call_act & " WHERE date_qso = @date_qso AND callsign = @callsign"
+            Else
+                cmd.CommandText = "INSERT OR IGNORE INTO qso_" & my_call_act & " (date_qso, callsign, operator, band, frequency, mode, rst, my_callsign, my_rst, home_call, stx, srx, unixdate)" &
+                    " VALUES (@date_qso, @callsign, '', @band, @frequency, @mode, @rst, @my_callsign, @my_rst, @home_call, @stx, @srx, @unixdate)"
+                cmd.Parameters.AddWithValue("@band", band_)
+                cmd.Parameters.AddWithValue("@frequency", freq_)
+                cmd.Parameters.AddWithValue("@mode", mode_)
+                cmd.Parameters.AddWithValue("@rst", send_)
+                cmd.Parameters.AddWithValue("@my_callsign", mycall_)
+                cmd.Parameters.AddWithValue("@my_rst", rcvd_)
+                cmd.Parameters.AddWithValue("@home_call", IIf(home_call = "", my_call_act, home_call))
+                cmd.Parameters.AddWithValue("@stx", sendnr_)
+                cmd.Parameters.AddWithValue("@srx", rcvdnr_)
+                cmd.Parameters.AddWithValue("@unixdate", TimeToUnix(qso_time))
+            End If
+            cmd.ExecuteNonQuery()
+        End Using
+        ' The next datagram may not carry every field, so none carries over to it.
+        call_ = "" : mycall_ = "" : band_ = "" : freq_ = "" : mode_ = ""
+        send_ = "" : rcvd_ = "" : sendnr_ = "" : rcvdnr_ = ""
+
+        Me.BeginInvoke(Sub()
+                           If DTP_akhir.Value < qso_time Then DTP_akhir.Value = qso_time
+                           btnSearch.PerformClick()
+                       End Sub)
     End Sub
 
     Function check_band(_data As String)

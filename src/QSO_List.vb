@@ -101,6 +101,11 @@ Partial Public Class QSO_List
         InitializeComponent()
     End Sub
 
+    Private Sub QSO_List_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Stops listening, so no receive thread keeps the program running.
+        ChkListening.Checked = False
+    End Sub
+
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
