@@ -466,6 +466,32 @@ Friend Class QSO_Data
 
 
     Private Sub BtnChkRadio_Click(sender As Object, e As EventArgs) Handles BtnChkRadio.Click
+        ' The rig is read through Hamlib's rigctld: f gives the frequency in Hz, m the mode and
+        ' passband, _ the rig's description. Its address is the first line of MyLog_rig.txt.
+        Dim rig_address As String = read_lines("MyLog_rig.txt", 1)(0)
+        If rig_address = "" Then rig_address = "localhost:4532"
+        Dim part() As String = rig_address.Split(":"c)
+        Try
+            Using rig As New Net.Sockets.TcpClient(part(0), If(part.Length > 1, CInt(part(1)), 4532))
+                rig.ReceiveTimeout = 3000
+                Dim reader As New StreamReader(rig.GetStream())
+                Dim writer As New StreamWriter(rig.GetStream()) With {.AutoFlush = True, .NewLine = vbLf}
+                writer.WriteLine("f")
+                Dim freq As String = reader.ReadLine()
+                writer.WriteLine("m")
+                Dim mode As String = reader.ReadLine()
+                reader.ReadLine()
+                writer.WriteLine("_")
+                LblRig.Text = reader.ReadLine()
+                TxtFreq.Text = (Val(freq) / 1000000).ToString(CultureInfo.InvariantCulture)
+                CboMode.Text = mode
+                Radio_Ready = True
+            End Using
+            TxtFreq_LostFocus(sender, e)
+        Catch ex As Exception
+            Radio_Ready = False
+            LblRig.Text = "Radio tidak terhubung (" & rig_address & ")"
+        End Try
     End Sub
 
 
