@@ -119,7 +119,7 @@ Friend Class QSO_Data
                 ' If no row matches, the Rows(0) accesses below raise IndexOutOfRangeException,
                 ' which the SQLiteException handler does not catch.
                 Dim dTime As DateTime = DateTime.ParseExact(date_qso, "yyyyMMddHHmmss", CultureInfo.InvariantCulture)
-                DTP_Tanggal.Text = dTime
+                DTP_Tanggal.Value = dTime
                 ' IsDBNull's Boolean is turned into "True" or "False" and converted back for the
                 ' test, so the condition is just whether the column is null.
                 TxtCallsign.Text = If(IsDBNull(dt.Rows(0).Item("callsign")).ToString, "", dt.Rows(0).Item("callsign"))

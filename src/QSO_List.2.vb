@@ -278,9 +278,9 @@ Partial Public Class QSO_List
 
         End While
 
-        ' LotW gets the file path instead of a record string.
-        Upload_lotw(QSO_Module.my_call_act + "_ADIF\" + filename)
         sw.Close()
+        ' LotW gets the file path instead of a record string, once the file is complete.
+        Upload_lotw(QSO_Module.my_call_act + "_ADIF\" + filename)
 
         ChkInternet.Checked = QSO_Module.konek_internet
 

@@ -153,8 +153,8 @@ Partial Public Class QSO_List
 
     Private Sub BtnCall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCall.Click
         Try
-            If (Not IO.Directory.Exists(directory & "\" & my_call_act & "_Backup")) Then
-                IO.Directory.CreateDirectory(directory & "\" & my_call_act & "_Backup")
+            If (Not IO.Directory.Exists(IO.Path.Combine(directory, my_call_act & "_Backup"))) Then
+                IO.Directory.CreateDirectory(IO.Path.Combine(directory, my_call_act & "_Backup"))
             End If
         Catch ex As Exception
 
@@ -349,7 +349,7 @@ Partial Public Class QSO_List
                 FileName = lvList.Items(recct).SubItems(1).Text.Replace("/", "-")
                 FileName2 = "00000000" & lvList.Items(recct).SubItems(0).Text
                 FileName2 = Microsoft.VisualBasic.Right(FileName2, 6)
-                new_jpg_file = my_call_act & "_" & TxtFolderQSL.Text + "\" + FileName + "-" + FileName2 + ".jpg" & Now.ToString("mmss") + ".jpg"
+                new_jpg_file = IO.Path.Combine(my_call_act & "_" & TxtFolderQSL.Text, FileName + "-" + FileName2 + ".jpg" & Now.ToString("mmss") + ".jpg")
 
                 If File.Exists(new_jpg_file) Then
                     Try
@@ -405,7 +405,7 @@ Partial Public Class QSO_List
     End Sub
 
     Public Function LoadPictures()
-        Dim dirname As String = System.Windows.Forms.Application.StartupPath
+        Dim dirname As String = directory
         CboPicture.Items.Clear()
         For Each filename As String In System.IO.Directory.GetFiles(dirname, "h_*.JPEG")
             CboPicture.Items.Add(IO.Path.GetFileNameWithoutExtension(filename & ".JPEG"))

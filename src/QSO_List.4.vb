@@ -58,7 +58,7 @@ Partial Public Class QSO_List
     End Sub
 
     Private Sub BtnConvert_Click(sender As Object, e As EventArgs) Handles BtnConvert.Click
-        Dim filepath As String = Application.StartupPath
+        Dim filepath As String = directory
 
         Dim filestream As IO.StreamWriter
         filestream = New IO.StreamWriter(my_call_act + "_import.adi")

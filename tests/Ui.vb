@@ -67,6 +67,11 @@ Public Module Ui
         data.Close()
     End Sub
 
+    ''' <summary>Runs an event handler of a window, as the event would (a key, a click on the list).</summary>
+    Public Sub Raise(ByVal target As Object, ByVal handler As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {target, e})
+    End Sub
+
     Public Function Rows(ByVal sql As String) As DataTable
         Return QSO_Module.GetData(sql.Replace("qso_", "qso_" & QSO_Module.my_call_act))
     End Function
@@ -87,7 +92,7 @@ Public Module Ui
                 Else
                     f.DialogResult = Answer
                 End If
-            ElseIf handlers.ContainsKey(f.GetType()) Then
+            ElseIf f.Modal AndAlso handlers.ContainsKey(f.GetType()) Then
                 Dim act As Action(Of Form) = handlers(f.GetType())
                 handlers.Remove(f.GetType())
                 act(f)
