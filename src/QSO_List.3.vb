@@ -163,7 +163,7 @@ Partial Public Class QSO_List
         verifikasi = Format(Now(), "yyyyMMddHHmmss").ToString
 
         Dim 输入 As String
-        输入 = "sqlite3 " & my_call_act & ".QsoLog " & Chr(34) + ".backup '" & directory & "\" & my_call_act & "_Backup\" & my_call_act & ".QsoLog." & verifikasi & " '" + Chr(34)
+        输入 = "sqlite3 " & my_call_act & ".QsoLog " & Chr(34) + ".backup '" & directory & "\" & my_call_act & "_Backup\" & my_call_act & ".QsoLog." & verifikasi & "'" + Chr(34)
         Dim p As New Process
 
         p.StartInfo.FileName = "cmd.exe"

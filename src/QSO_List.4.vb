@@ -280,7 +280,7 @@ Partial Public Class QSO_List
                 posisi = rawline.IndexOf("<qso_date:") + 10
                 panjang = Val(rawline.Substring(posisi, 1))
                 text = rawline.Substring(posisi + 2, panjang)
-                dates = text.Substring(6, 2) + "-" + text.Substring(4, 2) + "-" + text.Substring(0, 4)
+                dates = text.Substring(0, 4) + "-" + text.Substring(4, 2) + "-" + text.Substring(6, 2)
             End If
             If rawline.IndexOf("<time_on:") > -1 Then
                 posisi = rawline.IndexOf("<time_on:") + 9
@@ -293,7 +293,7 @@ Partial Public Class QSO_List
                 End Try
                 text = dates + " " + times
                 newRow("date_qso") = Format(Convert.ToDateTime(text), "yyyyMMddHHmmss")
-                Dim unixtime As Date = Format(Convert.ToDateTime(text), "dd/MM/yyyy HH:mm:ss")
+                Dim unixtime As Date = Convert.ToDateTime(text)
                 newRow("unixdate") = TimeToUnix(unixtime)
 
             End If
@@ -368,9 +368,7 @@ Partial Public Class QSO_List
                 tbl.Rows.Add(newRow)
                 adapter.Update(ds, "QSO")
 
-                If text <> "" Then
-                    jumlah_QSO = jumlah_QSO + 1
-                End If
+                jumlah_QSO = jumlah_QSO + 1
 
             Catch ex As SQLiteException
                 tbl.Rows.Clear()

@@ -72,6 +72,23 @@ Public Module Ui
         target.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {target, e})
     End Sub
 
+    ''' <summary>Prints a document the way the print preview does and returns its pages.</summary>
+    Public Function PrintPages(ByVal doc As Printing.PrintDocument) As Printing.PreviewPageInfo()
+        Dim preview As New Printing.PreviewPrintController
+        doc.PrintController = preview
+        doc.Print()
+        Return preview.GetPreviewPageInfo()
+    End Function
+
+    ''' <summary>Adds QSOs straight to the log: one a minute from the time given, on 20m.</summary>
+    Public Sub FillLog(ByVal count As Integer, ByVal start As Date)
+        For i = 0 To count - 1
+            Dim t As Date = start.AddMinutes(i)
+            QSO_Module.ExecNonQuery("INSERT INTO qso_" & QSO_Module.my_call_act & " VALUES ('" & Format(t, "yyyyMMddHHmmss") & "', 'K" & i & "AA', 'Op " & i &
+                                    "', '20m', '14.074', 'FT8', '59', '" & QSO_Module.my_call_act & "', '57', '" & QSO_Module.my_call_act & "', '', '', " & QSO_Module.TimeToUnix(t) & ")")
+        Next
+    End Sub
+
     Public Function Rows(ByVal sql As String) As DataTable
         Return QSO_Module.GetData(sql.Replace("qso_", "qso_" & QSO_Module.my_call_act))
     End Function
@@ -92,6 +109,9 @@ Public Module Ui
                 Else
                     f.DialogResult = Answer
                 End If
+            ElseIf f.Modal AndAlso f.GetType().Name = "DialogForm" AndAlso f.AcceptButton IsNot Nothing Then
+                ' A file dialog: its Open or Save button takes the file name it was given.
+                f.AcceptButton.PerformClick()
             ElseIf f.Modal AndAlso handlers.ContainsKey(f.GetType()) Then
                 Dim act As Action(Of Form) = handlers(f.GetType())
                 handlers.Remove(f.GetType())
