@@ -2,6 +2,7 @@ Imports System.Data.SQLite
 Imports QsoLog.QSO_Module
 
 Public Class ExportTests
+    Inherits UiTest
 
     Private Shared ReadOnly QsoTime As New Date(2026, 12, 15, 1, 2, 0)
 

@@ -1,6 +1,7 @@
 Imports QsoLog.QSO_Module
 
 Public Class LogTests
+    Inherits UiTest
 
     Private Shared ReadOnly QsoTime As New Date(2026, 12, 15, 1, 2, 0)
 

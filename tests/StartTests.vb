@@ -1,4 +1,5 @@
 Public Class StartTests
+    Inherits UiTest
 
     <Fact>
     Public Sub FirstStartAsksForTheStationCreatesTheLogAndTheAddress()

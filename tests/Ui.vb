@@ -33,14 +33,25 @@ Public Module Ui
     Public Sub Listen()
         Messages.Clear()
         handlers.Clear()
+        Failure = Nothing
         Answer = DialogResult.OK
         If ticker IsNot Nothing Then ticker.Dispose()
         ticker = New Timer With {.Interval = 50}
         ticker.Start()
     End Sub
 
+    ''' <summary>What failed inside a window's handler; UiTest reports it when the test ends.</summary>
+    Public Failure As Exception
+
     Public Sub WhenShown(Of T As Form)(ByVal act As Action(Of T))
-        handlers(GetType(T)) = Sub(f) act(DirectCast(f, T))
+        handlers(GetType(T)) = Sub(f)
+                                   Try
+                                       act(DirectCast(f, T))
+                                   Catch ex As Exception
+                                       Failure = ex
+                                       f.Close()
+                                   End Try
+                               End Sub
     End Sub
 
     Public Function OpenList() As QSO_List
@@ -115,8 +126,19 @@ Public Module Ui
             ElseIf f.Modal AndAlso handlers.ContainsKey(f.GetType()) Then
                 Dim act As Action(Of Form) = handlers(f.GetType())
                 handlers.Remove(f.GetType())
-                act(f)
+                ' Run from the window's message queue, not inside the tick, so that the dialogs it
+                ' opens are answered too.
+                f.BeginInvoke(act, f)
             End If
         Next
     End Sub
 End Module
+
+''' <summary>A test of the program's windows: fails when a window's handler failed.</summary>
+Public MustInherit Class UiTest
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Ui.Failure IsNot Nothing Then Throw New Exception("In a window: " & Ui.Failure.Message, Ui.Failure)
+    End Sub
+End Class
