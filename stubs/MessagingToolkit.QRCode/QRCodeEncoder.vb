@@ -21,6 +21,3 @@ Namespace MessagingToolkit.QRCode.Codec
     End Class
 
 End Namespace
-
-Namespace MessagingToolkit.QRCode.Codec.Data
-End Namespace
