@@ -484,7 +484,7 @@ Friend Class QSO_Data
                 writer.WriteLine("_")
                 LblRig.Text = reader.ReadLine()
                 TxtFreq.Text = (Val(freq) / 1000000).ToString(CultureInfo.InvariantCulture)
-                CboMode.Text = mode
+                CboMode.SelectedIndex = CboMode.FindStringExact(mode)
                 Radio_Ready = True
             End Using
             TxtFreq_LostFocus(sender, e)

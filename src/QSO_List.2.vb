@@ -447,6 +447,10 @@ Partial Public Class QSO_List
         Me.Hide()
         QSO_Settings.ShowDialog()
         Me.Show()
+        ' Setting may have switched the station: the list turns to its log.
+        BtnCall.Text = QSO_Module.my_call
+        TxtOperator.Text = QSO_Module.home_call
+        btnSearch_Click(sender, e)
     End Sub
 
     Private Sub ChkListening_CheckedChanged(sender As Object, e As EventArgs) Handles ChkListening.CheckedChanged

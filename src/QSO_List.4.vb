@@ -397,6 +397,9 @@ Partial Public Class QSO_List
 
             real_data = real_data + (ControlChars.CrLf)
 
+            ' A datagram may not carry every field, so none carries over from the one before.
+            datetime_ = "" : call_ = "" : mycall_ = "" : band_ = "" : freq_ = "" : mode_ = ""
+            send_ = "" : rcvd_ = "" : sendnr_ = "" : rcvdnr_ = ""
             pilih_data()
             NewInitialize()
 
@@ -670,10 +673,6 @@ Partial Public Class QSO_List
             End If
             cmd.ExecuteNonQuery()
         End Using
-        ' The next datagram may not carry every field, so none carries over to it.
-        call_ = "" : mycall_ = "" : band_ = "" : freq_ = "" : mode_ = ""
-        send_ = "" : rcvd_ = "" : sendnr_ = "" : rcvdnr_ = ""
-
         Me.BeginInvoke(Sub()
                            If DTP_akhir.Value < qso_time Then DTP_akhir.Value = qso_time
                            btnSearch.PerformClick()

@@ -133,7 +133,7 @@ Module QSO_Module
     End Function
 
     Public Function TimeToUnix(ByVal dteDate As Date) As Long
-        Return CLng((dteDate - New Date(1970, 1, 1)).TotalSeconds)
+        Return CLng(Fix((dteDate - New Date(1970, 1, 1)).TotalSeconds))
     End Function
 
     'QRZ XML: user dan password dari qsl.net, lalu login untuk mendapat session key

@@ -60,6 +60,10 @@ Public Class QSO_MyAddress
         objReader.Close()
 
         If My.Computer.Keyboard.AltKeyDown Then
+            Me.ClientSize = New Size(Me.ClientSize.Width, BtnUpgrade.Bottom + 12)
+        Else
+            ' The window is used again after closing: without Alt it is back to its first size.
+            Me.ClientSize = New Size(Me.ClientSize.Width, BtnClose.Bottom + 14)
         End If
     End Sub
 

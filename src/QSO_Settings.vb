@@ -28,6 +28,8 @@ Public Class QSO_Settings
         End If
         File.WriteAllText("my_call.txt", TxtCall.Text.Trim())
         File.WriteAllLines("MyLog_operator.txt", {TxtName.Text, TxtHomeCall.Text})
+        ' A callsign with "/" (YB2DEF/P) puts its email file in a folder of that name.
+        IO.Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(TxtCall.Text.Trim() & "_email.txt")))
         File.WriteAllLines(TxtCall.Text.Trim() & "_email.txt", {TxtEmail.Text})
         File.WriteAllLines("MyLog_logbook.txt", {TxtHrdlogCall.Text, TxtHrdlogCode.Text, TxtClublogEmail.Text, TxtClublogPass.Text,
                            TxtClublogApi.Text, TxtEqslUser.Text, TxtEqslPass.Text, TxtQrzApi.Text, TxtTqslProgram.Text, TxtTqslLocation.Text})

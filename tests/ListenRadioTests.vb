@@ -22,6 +22,11 @@ Public Class ListenRadioTests
                "</call><snt>59</snt><sntnr>5</sntnr><rcv>57</rcv><rcvnr>7</rcvnr><gridsquare></gridsquare><ID>" & Guid.NewGuid().ToString("N") & "</ID></" & kind & ">"
     End Function
 
+    Private Shared Function Adif(ByVal time As Date) As String
+        Return "<call:4>K1JT <gridsquare:4>FN20 <mode:3>FT8 <rst_sent:3>-10 <rst_rcvd:3>-12 <qso_date:8>" & time.ToString("yyyyMMdd") & " <time_on:6>" & time.ToString("HHmm") &
+               "30 <qso_date_off:8>" & time.ToString("yyyyMMdd") & " <time_off:6>" & time.ToString("HHmm") & "50 <band:3>20m <freq:9>14.075123 <station_callsign:6>YB1ABC <eor>"
+    End Function
+
     <Fact>
     Public Sub ListeningLogsReplacesAndDeletesTheContactsItReceives()
         Ui.NewStation()
@@ -37,10 +42,7 @@ Public Class ListenRadioTests
 
         Send(list, Contact("contactreplace", t, "W1AX", "1407400"), Function() calls() = "K1ABC W1AX")
         Send(list, Contact("contactdelete", t.AddMinutes(1), "K1ABC", "710000"), Function() calls() = "W1AX")
-        Send(list, "<timestamp>garbage", Function() False)
-        Send(list, "<call:4>K1JT <gridsquare:4>FN20 <mode:3>FT8 <rst_sent:3>-10 <rst_rcvd:3>-12 <qso_date:8>" & t.ToString("yyyyMMdd") & " <time_on:6>" & t.ToString("HHmm") &
-             "30 <qso_date_off:8>" & t.ToString("yyyyMMdd") & " <time_off:6>" & t.ToString("HHmm") & "50 <band:3>20m <freq:9>14.075123 <station_callsign:6>YB1ABC <eor>",
-             Function() calls() = "K1JT W1AX")
+        Send(list, Adif(t), Function() calls() = "K1JT W1AX")
         Assert.Equal("K1JT W1AX", calls())
         Assert.Equal("14.075", Ui.Rows("SELECT frequency FROM qso_ WHERE callsign = 'K1JT'").Rows(0)(0))
 
@@ -48,6 +50,12 @@ Public Class ListenRadioTests
         list.ChkListening.Checked = True
         Send(list, Contact("contactinfo", t.AddMinutes(2), "JA1XY", "2107400"), Function() calls() = "JA1XY K1JT W1AX")
         Assert.Equal("JA1XY K1JT W1AX", calls())
+
+        ' A contact that is not logged (its time can't be read) leaves nothing for the next one.
+        Dim bad As String = Contact("contactinfo", t.AddMinutes(3), "OH2BAD", "1407400")
+        Send(list, bad.Replace(t.AddMinutes(3).ToString("yyyy-MM-dd"), "15 Dec 2026"), Function() True)
+        Send(list, Adif(t.AddMinutes(4)).Replace("<call:4>K1JT ", ""), Function() list.lvList.Items.Count = 4)
+        Assert.Equal("", Ui.Rows("SELECT callsign FROM qso_ WHERE date_qso = '" & t.AddMinutes(4).ToString("yyyyMMddHHmm") & "30'").Rows(0)(0))
         list.Close()
     End Sub
 
@@ -72,10 +80,14 @@ Public Class ListenRadioTests
                     Dim reader As New StreamReader(control.GetStream())
                     writer.WriteLine("F 14074000") : reader.ReadLine()
                     writer.WriteLine("M USB 0") : reader.ReadLine()
+                    data.BtnChkRadio.PerformClick()
+                    Assert.Equal({"14.074", "USB", "20m"}, {data.TxtFreq.Text, data.CboMode.Text, data.TxtBand.Text})
+                    Assert.NotEqual("", data.LblRig.Text)
+                    ' A mode the Mode list lacks leaves the box empty, not at the mode before.
+                    writer.WriteLine("M AM 0") : reader.ReadLine()
+                    data.BtnChkRadio.PerformClick()
+                    Assert.Equal("", data.CboMode.Text)
                 End Using
-                data.BtnChkRadio.PerformClick()
-                Assert.Equal({"14.074", "USB", "20m"}, {data.TxtFreq.Text, data.CboMode.Text, data.TxtBand.Text})
-                Assert.NotEqual("", data.LblRig.Text)
             Finally
                 rig.Kill()
                 rig.WaitForExit()

@@ -11,7 +11,7 @@ Public Class LogTests
         Dim data As New QSO_Data With {.State = FormState.adStateAddMode}
         data.Show()
         data.ChkAutoDate.Checked = False
-        data.DTP_Tanggal.Value = QsoTime
+        data.DTP_Tanggal.Value = QsoTime.AddMilliseconds(600)
         data.btnSave.PerformClick()
         Assert.Contains("Call Sign/Frekuensi/Mode harus diisi", Ui.Messages.Last())
 
@@ -21,7 +21,7 @@ Public Class LogTests
         Assert.Equal("40m", data.TxtBand.Text)
         data.CboMode.Text = "FT8"
         Ui.Raise(data, "TxtMyRST_KeyPress", New KeyPressEventArgs(ChrW(13)))
-        Assert.Equal(1, Ui.Rows("SELECT * FROM qso_ WHERE callsign = 'W1AW' AND band = '40m'").Rows.Count)
+        Assert.Equal(1, Ui.Rows("SELECT * FROM qso_ WHERE callsign = 'W1AW' AND band = '40m' AND unixdate = 1797296520").Rows.Count)
 
         data.TxtCallsign.Text = "W1AW"
         Ui.Raise(data, "TxtFreq_LostFocus", EventArgs.Empty)

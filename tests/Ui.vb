@@ -64,6 +64,12 @@ Public Module Ui
     Public Sub AddQso(ByVal callsign As String, ByVal time As Date, ByVal freq As String, ByVal mode As String)
         Dim data As New QSO_Data With {.State = QSO_Module.FormState.adStateAddMode}
         data.Show()
+        SaveQso(data, callsign, time, freq, mode)
+        data.Close()
+    End Sub
+
+    ''' <summary>Fills an open QSO_Data window in add mode and saves it.</summary>
+    Friend Sub SaveQso(ByVal data As QSO_Data, ByVal callsign As String, ByVal time As Date, ByVal freq As String, ByVal mode As String)
         data.ChkAutoDate.Checked = False
         data.DTP_Tanggal.Value = time
         data.TxtCallsign.Text = callsign
@@ -75,7 +81,6 @@ Public Module Ui
         data.TxtRST.Text = "59"
         data.TxtMyRST.Text = "57"
         data.btnSave.PerformClick()
-        data.Close()
     End Sub
 
     ''' <summary>Runs an event handler of a window, as the event would (a key, a click on the list).</summary>
@@ -93,11 +98,21 @@ Public Module Ui
 
     ''' <summary>Adds QSOs straight to the log: one a minute from the time given, on 20m.</summary>
     Public Sub FillLog(ByVal count As Integer, ByVal start As Date)
-        For i = 0 To count - 1
-            Dim t As Date = start.AddMinutes(i)
-            QSO_Module.ExecNonQuery("INSERT INTO qso_" & QSO_Module.my_call_act & " VALUES ('" & Format(t, "yyyyMMddHHmmss") & "', 'K" & i & "AA', 'Op " & i &
-                                    "', '20m', '14.074', 'FT8', '59', '" & QSO_Module.my_call_act & "', '57', '" & QSO_Module.my_call_act & "', '', '', " & QSO_Module.TimeToUnix(t) & ")")
-        Next
+        Using cn As New SQLite.SQLiteConnection(QSO_Module.cnString)
+            cn.Open()
+            For i = 0 To count - 1
+                Dim t As Date = start.AddMinutes(i)
+                Using cmd As New SQLite.SQLiteCommand("INSERT INTO qso_" & QSO_Module.my_call_act &
+                                                      " VALUES (@date, @call, @op, '20m', '14.074', 'FT8', '59', @my_call, '57', @my_call, '', '', @unix)", cn)
+                    cmd.Parameters.AddWithValue("@date", Format(t, "yyyyMMddHHmmss"))
+                    cmd.Parameters.AddWithValue("@call", "K" & i & "AA")
+                    cmd.Parameters.AddWithValue("@op", "Op " & i)
+                    cmd.Parameters.AddWithValue("@my_call", QSO_Module.my_call_act)
+                    cmd.Parameters.AddWithValue("@unix", QSO_Module.TimeToUnix(t))
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
     End Sub
 
     Public Function Rows(ByVal sql As String) As DataTable

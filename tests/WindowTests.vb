@@ -4,12 +4,13 @@ Public Class WindowTests
     Inherits UiTest
 
     <Fact>
-    Public Sub SettingsSaveTheStationAndTheLogbookKeys()
+    Public Sub SettingsSaveTheStationAndTheLogbookKeysAndTheListTurnsToItsLog()
         Ui.NewStation()
+        Ui.FillLog(2, Date.UtcNow.AddMinutes(-5))
         Dim list = Ui.OpenList()
         Ui.WhenShown(Of QSO_Settings)(Sub(f)
                                           Assert.Equal("YB1ABC", f.TxtCall.Text)
-                                          f.TxtCall.Text = "YC2XYZ"
+                                          f.TxtCall.Text = "YC2XYZ/P"
                                           f.TxtName.Text = "Sari"
                                           f.TxtHomeCall.Text = "YB9OP"
                                           f.TxtEmail.Text = "yc2xyz@mail.example"
@@ -18,13 +19,29 @@ Public Class WindowTests
                                           f.BtnSave.PerformClick()
                                       End Sub)
         list.BtnSetting.PerformClick()
-        list.Close()
-        Assert.Equal("YC2XYZ", File.ReadAllText("my_call.txt"))
+        Assert.Equal("YC2XYZ/P", File.ReadAllText("my_call.txt"))
         Assert.Equal({"YC2XYZ", "Sari", "YB9OP"}, {my_call_act, my_name, home_call})
-        Assert.Equal("yc2xyz@mail.example", File.ReadAllLines("YC2XYZ_email.txt")(0))
+        Assert.Equal("yc2xyz@mail.example", File.ReadAllLines("YC2XYZ/P_email.txt")(0))
         Assert.True(File.Exists("YC2XYZ.QsoLog"))
         load_key()
         Assert.Equal({"QRZ-KEY", "Home", ""}, {qrz_api, tqsl_location, hrdlog_code})
+        Assert.Equal({"YC2XYZ/P", "0 record(s)"}, {list.BtnCall.Text, list.LblRecnum.Text})
+
+        Ui.WhenShown(Of QSO_Data)(Sub(f)
+                                      Ui.SaveQso(f, "JA1XY", Date.UtcNow.AddMinutes(-1), "21.074", "FT8")
+                                      f.Close()
+                                  End Sub)
+        list.btnAdd.PerformClick()
+        Assert.Equal({"JA1XY"}, list.lvList.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+
+        Ui.WhenShown(Of QSO_Settings)(Sub(f)
+                                          f.TxtCall.Text = "YB1ABC"
+                                          f.TxtHomeCall.Text = "YB1ABC"
+                                          f.BtnSave.PerformClick()
+                                      End Sub)
+        list.BtnSetting.PerformClick()
+        Assert.Equal({"YB1ABC", "2 record(s)"}, {list.BtnCall.Text, list.LblRecnum.Text})
+        list.Close()
     End Sub
 
     <Fact>
