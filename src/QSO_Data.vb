@@ -794,6 +794,8 @@ Friend Class QSO_Data
         request = System.Net.WebRequest.Create(MyUrl)
         Try
             Respon = request.GetResponse
+            ' Closing frees the connection: an unclosed answer holds one of the two a host allows.
+            Respon.Close()
             LblInternet.Text = ""
         Catch ex As Exception
             ' Unchecking here also sets konek_internet to False through the CheckedChanged

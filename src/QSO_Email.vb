@@ -10,10 +10,6 @@ Public Class QSO_Email
     End Sub
 
     Private Sub BtnSave_Click(sender As Object, e As EventArgs) Handles BtnSave.Click
-        If TxtEmail.Text = "" Or TxtPassword.Text = "" Then
-            MsgBox("Email dan Password harus diisi", MsgBoxStyle.Critical)
-            Exit Sub
-        End If
         File.WriteAllLines("MyLog_MailApps.txt", {TxtEmail.Text, TxtPassword.Text, TxtCc.Text})
         QSO_Module.emailCc = TxtCc.Text
         Me.Close()

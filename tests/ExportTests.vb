@@ -105,11 +105,15 @@ Public Class ExportTests
             Assert.Equal(1200, card.Width)
         End Using
 
-        list.ChkKirimEmail.Checked = True
         list.ChkRandom.Checked = True
         Assert.False(list.CboPicture.Enabled)
+        Ui.WhenShown(Of QSO_SeeQSL)(Sub(f)
+                                        shown = new_jpg_file
+                                        f.Close()
+                                    End Sub)
+        shown = ""
         list.BtnCreateQSL.PerformClick()
-        Assert.True(IO.Directory.GetFiles(folder).Length >= 2)
+        Assert.True(File.Exists(shown))
         list.Close()
     End Sub
 

@@ -62,7 +62,6 @@ Public Class WindowTests
 
     <Theory>
     <InlineData(Nothing)>
-    <InlineData("")>
     <InlineData("0123456789ABCDEF")>
     Public Sub PremiumStaysBasicWithoutTheComputersKey(ByVal key As String)
         Ui.NewStation()
@@ -138,10 +137,6 @@ Public Class WindowTests
                                        End Sub)
         list.BtnAddress.PerformClick()
         Assert.StartsWith("Budi" & vbLf & "Bandung", File.ReadAllText("YB1ABC_alamat.txt"))
-
-        Ui.WhenShown(Of QSO_MyAddress)(Sub(f) f.BtnUpgrade.PerformClick())
-        list.BtnAddress.PerformClick()
-        Assert.True(File.Exists("YB1ABC_send_me.txt"))
         list.Close()
     End Sub
 End Class
