@@ -82,7 +82,7 @@ Public Class ExportTests
     <Fact>
     Public Sub QslCardsAreDrawnSavedAndTheFirstIsShown()
         Using picture As New Bitmap(1200, 800)
-            IO.Directory.SetCurrentDirectory(Ui.NewStation())
+            Ui.NewStation()
             picture.Save("h_card.JPG", Imaging.ImageFormat.Jpeg)
         End Using
         Ui.FillLog(2, QsoTime)
@@ -119,7 +119,7 @@ Public Class ExportTests
 
     <Fact>
     Public Sub BackupCopiesTheLogThroughTheShell()
-        Dim stubs As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "stubs"))
+        Dim stubs As String = StandIn.Stubs
         Environment.SetEnvironmentVariable("PATH", stubs & ":" & Environment.GetEnvironmentVariable("PATH"))
         Dim list = ListOf(3)
         list.BtnCall.PerformClick()

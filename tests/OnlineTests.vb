@@ -109,7 +109,7 @@ Public Class OnlineTests
     <Fact>
     Public Sub QslCardsAreMailedToTheQrzAddressWithTheCardAndTheCc()
         Using picture As New Bitmap(600, 400)
-            IO.Directory.SetCurrentDirectory(Ui.NewStation())
+            Ui.NewStation()
             picture.Save("h_card.JPG", Imaging.ImageFormat.Jpeg)
         End Using
         Ui.AddQso("W1AW", Date.UtcNow.AddMinutes(-3), "14.074", "FT8")
