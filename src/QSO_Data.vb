@@ -215,6 +215,7 @@ Friend Class QSO_Data
                     .Rows(0).Item("my_callsign") = LblMyCallsign.Text
                     .Rows(0).Item("my_rst") = IIf(TxtMyRST.Text = "", "", TxtMyRST.Text)
                     .Rows(0).Item("home_call") = IIf(home_call = "", my_call_act, home_call)
+                    .Rows(0).Item("unixdate") = TimeToUnix(DTP_Tanggal.Value)
 
                     filename_lotw = my_call_act & "-" & TxtCallsign.Text.Replace("/", "_") & "-" & Format(Now, "yyyyMMdd_HHmmss") & ".adi"
 
@@ -248,6 +249,8 @@ Friend Class QSO_Data
                 End If
                 TxtCallsign.Select()
             Catch ex As SQLiteException
+                ' The row that failed is dropped, so the next save does not try it again.
+                dsQSO.RejectChanges()
                 MsgBox("Duplikat Data : " & Format(DTP_Tanggal.Value, "dd-MM-yyyy HH:mm:ss"))
             End Try
 
@@ -365,13 +368,15 @@ Friend Class QSO_Data
             While MyDR.Read()
             End While
 
-            objCmd.Connection.Close()
             ' HasRows alone decides the result. The loop only drains the reader before the
-            ' connection closes. On an exception the function returns False and leaves adaData as
-            ' it was.
+            ' connection closes. On an exception the function returns False, and adaData is False
+            ' too.
             CariCallsign = adaData          ' jika ditemukan nilainya = True
         Catch ex As Exception
+            adaData = False
             Return (False)
+        Finally
+            objConn.Close()
         End Try
     End Function
 
@@ -402,6 +407,7 @@ Friend Class QSO_Data
             receiveStream = response.GetResponseStream()
             readStream = New System.IO.StreamReader(receiveStream)
             sourcode = readStream.ReadToEnd()
+            response.Close()
         Catch ex As Exception
             Exit Sub
         End Try
@@ -526,10 +532,17 @@ Friend Class QSO_Data
 
             request = System.Net.WebRequest.Create("https://xmldata.qrz.com/xml/current/?s=" & qrz_key & ";callsign=" & s_callsign)
             Dim reader As System.IO.StreamReader = Nothing
-            response = request.GetResponse()
-            receiveStream = response.GetResponseStream()
-            readStream = New System.IO.StreamReader(receiveStream)
-            Dim sourcode As String = readStream.ReadToEnd()
+            Dim sourcode As String
+            ' A lookup that fails on the network ends like one without a session.
+            Try
+                response = request.GetResponse()
+                receiveStream = response.GetResponseStream()
+                readStream = New System.IO.StreamReader(receiveStream)
+                sourcode = readStream.ReadToEnd()
+                response.Close()
+            Catch ex As Exception
+                Exit Sub
+            End Try
 
             Dim p As Long
             Dim p2 As Integer
@@ -696,8 +709,9 @@ Friend Class QSO_Data
     End Function
 
     Private Sub TxtBand_LostFocus(sender As Object, e As EventArgs) Handles TxtBand.LostFocus
-        ' Val keeps only the leading number, so "20m" becomes "20".
-        TxtBand.Text = Val(TxtBand.Text)
+        ' Val tidies a bare number, so " 20" becomes "20"; a band with its unit, such as "20m",
+        ' stays as it is.
+        If IsNumeric(TxtBand.Text) Then TxtBand.Text = Val(TxtBand.Text)
     End Sub
 
     Private Sub TxtFreq_LostFocus(sender As Object, e As EventArgs) Handles TxtFreq.LostFocus

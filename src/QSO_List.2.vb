@@ -102,8 +102,8 @@ Partial Public Class QSO_List
 
     Private Sub frmMemberList_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         If Me.WindowState = FormWindowState.Minimized Then Exit Sub
-        If Me.Width < 550 Then Me.Width = 500
-        If Me.Height < 250 Then Me.Height = 200
+        If Me.Width < 550 Then Me.Width = 550
+        If Me.Height < 250 Then Me.Height = 250
         ' The list fills the form, leaving 300 pixels of height and 40 of width for the other
         ' controls.
         lvList.Height = (Me.Height) - 300
@@ -142,9 +142,9 @@ Partial Public Class QSO_List
 
         If MsgBox("Delete QSO with " & s_callsign, MsgBoxStyle.OkCancel, "Delete QSO") = MsgBoxResult.Ok Then
             If s_datetime <> "" Then
-                ' The delete matches on date_qso alone, so every row with that timestamp is
-                ' removed.
-                Dim errmsg As Boolean = QSO_Module.ExecNonQuery("DELETE FROM  qso_" & QSO_Module.my_call_act & "  WHERE date_qso= '" & s_datetime.Replace("'", "''") & "'")
+                ' The delete matches date_qso and callsign, the row's key, so another QSO at
+                ' the same time stays.
+                Dim errmsg As Boolean = QSO_Module.ExecNonQuery("DELETE FROM  qso_" & QSO_Module.my_call_act & "  WHERE date_qso= '" & s_datetime.Replace("'", "''") & "' AND callsign = '" & s_callsign.Replace("'", "''") & "'")
                 If errmsg = "True" Then
                     MsgBox("Record is deleted.", MsgBoxStyle.Information)
                     FillList()
@@ -299,7 +299,8 @@ Partial Public Class QSO_List
 
         PictQSL.Height = iHeight
         PictQSL.Width = iWidth
-        PictQSL.Image = Image.FromFile(CboPicture.SelectedItem)
+        ' Read from a copy in memory, so the picture file is not held open.
+        PictQSL.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(CboPicture.SelectedItem)))
     End Sub
 
     Private Sub BBtnFileMgmt_Click(sender As Object, e As EventArgs) Handles BtnFileMgmt.Click
@@ -370,7 +371,7 @@ Partial Public Class QSO_List
 
     ''' <summary>
     ''' Writes the list as CSV with every field quoted and inner quotes doubled, then adds three
-    ''' spreadsheet helper columns. Any exception returns False.
+    ''' spreadsheet helper columns. Any exception is shown and returns False.
     ''' </summary>
     Public Function ExportListViewToCSV(ByVal filename As String, ByVal lv As ListView) As Boolean
         Dim iSumDiff As Integer = 0
@@ -390,8 +391,9 @@ Partial Public Class QSO_List
             normal = "+NX/20"
         End If
 
+        Dim writer As IO.StreamWriter = Nothing
         Try
-            Dim writer As New IO.StreamWriter(filename)
+            writer = New IO.StreamWriter(filename)
             Dim count As Integer
             Dim col As Integer
 
@@ -438,7 +440,10 @@ Partial Public Class QSO_List
             Next
             writer.Close()
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
             Return False
+        Finally
+            If writer IsNot Nothing Then writer.Close()
         End Try
         Return True
     End Function
@@ -684,7 +689,9 @@ Partial Public Class QSO_List
         ev.Graphics.DrawString(QSO_Module.my_call & " - Data QSO", New Font(Me.Font.Name, 20, FontStyle.Bold), Brushes.Black, 30 + number, rowCounter)
         rowCounter = 49.0
         If System.IO.File.Exists("ORARI.JPG") Then
-            ev.Graphics.DrawImage(Image.FromFile("ORARI.JPG"), 720 + number, 15, 50, 100)
+            Using logo As Image = Image.FromFile("ORARI.JPG")
+                ev.Graphics.DrawImage(logo, 720 + number, 15, 50, 100)
+            End Using
         End If
 
         ev.Graphics.DrawString("Band", textFont, Brushes.Black, 60 + number, rowCounter)

@@ -57,6 +57,7 @@ Partial Public Class QSO_List
             Dim dataStream1 As Stream = response1.GetResponseStream()
             Dim reader1 As New StreamReader(dataStream1)
             Dim responseFromServer1 As String = reader1.ReadToEnd()
+            response1.Close()
             Dim user As String
             Dim pass As String
             Dim RSearch As String
@@ -87,6 +88,7 @@ Partial Public Class QSO_List
             Dim dataStream As Stream = response.GetResponseStream()
             Dim reader As New StreamReader(dataStream)
             Dim responseFromServer As String = reader.ReadToEnd()
+            response.Close()
 
             RSearch = "<Key>"
             REndSearch = "</Key"
@@ -148,6 +150,11 @@ Partial Public Class QSO_List
             ToprintQty += 3
             recordcounter += 1
         End While
+        ' A page that the last label fills ends the labels; no empty page follows.
+        If recordcounter = lvList.Items.Count Then
+            recordcounter = 0
+            ev.HasMorePages = False
+        End If
 
     End Sub
 
@@ -179,7 +186,13 @@ Partial Public Class QSO_List
         p.WaitForExit()
         p.Close()
 
-        MsgBox("Backup Created Successfully!", MsgBoxStyle.Information, "Backup")
+        ' Success is the backup file itself: a folder that could not be made or a failed sqlite3
+        ' leaves none.
+        If File.Exists(IO.Path.Combine(directory, my_call_act & "_Backup", my_call_act & ".QsoLog." & verifikasi)) Then
+            MsgBox("Backup Created Successfully!", MsgBoxStyle.Information, "Backup")
+        Else
+            MsgBox("Backup Failed!", MsgBoxStyle.Critical, "Backup")
+        End If
     End Sub
 
     Private Sub BtnAddress_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnAddress.Click
@@ -195,6 +208,8 @@ Partial Public Class QSO_List
         Dim fMode As New Font("Arial", 28)
         Dim blackBrush As New SolidBrush(Color.Black) ' black brush
         Dim fOperator As New Font("Arial", 10)
+        Dim fAlamat As New Font("Tahoma", 24)
+        Dim fAlamat2 As New Font("Tahoma", 20)
 
         Dim brush As SolidBrush
         Dim brush2 As SolidBrush
@@ -253,7 +268,8 @@ Partial Public Class QSO_List
                 Else
                     file_gbr = CboPicture.Text
                 End If
-                Dim myimage As Image = Image.FromFile(file_gbr)
+                ' Read from a copy in memory, so the picture file is not held open.
+                Dim myimage As Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(file_gbr)))
                 Dim G As Drawing.Graphics
                 G = Drawing.Graphics.FromImage(myimage)
 
@@ -269,17 +285,17 @@ Partial Public Class QSO_List
                 Dim tinggitext As Integer
                 tinggitext = 30
                 If ChkAlamat.Checked Then
-                    G.DrawString(my_call & " - " & arrLine(0), New Font("Tahoma", 24), brush, 50, tinggitext - 10)
+                    G.DrawString(my_call & " - " & arrLine(0), fAlamat, brush, 50, tinggitext - 10)
                     For i = 1 To LineCount - 1
                         tinggitext = tinggitext + 28
-                        G.DrawString(arrLine(i), New Font("Tahoma", 20), brush, 50, tinggitext)
+                        G.DrawString(arrLine(i), fAlamat2, brush, 50, tinggitext)
                     Next
                 Else
                     tinggitext = 270
-                    G.DrawString(my_call & " - " & arrLine(0), New Font("Tahoma", 24), brush, 50, tinggitext - 10)
+                    G.DrawString(my_call & " - " & arrLine(0), fAlamat, brush, 50, tinggitext - 10)
                     For i = 1 To LineCount - 1
                         tinggitext = tinggitext + 28
-                        G.DrawString(arrLine(i), New Font("Tahoma", 20), brush, 50, tinggitext)
+                        G.DrawString(arrLine(i), fAlamat2, brush, 50, tinggitext)
                     Next
                 End If
                 PictHorizontal = IIf(Microsoft.VisualBasic.Left(file_gbr, 2) = "h_", True, False)
@@ -294,7 +310,9 @@ Partial Public Class QSO_List
                 PosisiData = IIf(Microsoft.VisualBasic.Left(file_gbr, 2) = "v_", JarakKananHead, JarakKananData)
 
                 If File.Exists("BarcodeBG.png") Then
-                    G.DrawImage(Image.FromFile("BarcodeBG.png"), 100, PosisiData + 50, 700, 160)
+                    Using bg As Image = Image.FromFile("BarcodeBG.png")
+                        G.DrawImage(bg, 100, PosisiData + 50, 700, 160)
+                    End Using
                 End If
                 G.DrawString("To Station :", fMode, brush2, 115, PosisiData + 50)
                 G.DrawString(lvList.Items(recct).SubItems(1).Text, fMode, brush2, 350, PosisiData + 50)
@@ -320,7 +338,9 @@ Partial Public Class QSO_List
                 G.DrawString(lvList.Items(recct).SubItems(6).Text, fDate, brush2, 590, PosisiData + 170)
 
                 If File.Exists("BarcodeBG.png") Then
-                    G.DrawImage(Image.FromFile("BarcodeBG.png"), ImageRight + 50, PosisiData + 20, 120, 120)
+                    Using bg As Image = Image.FromFile("BarcodeBG.png")
+                        G.DrawImage(bg, ImageRight + 50, PosisiData + 20, 120, 120)
+                    End Using
                 End If
                 G.DrawImage(imgQRCODE, ImageRight + 53, PosisiData + 23, 115, 115)
 
@@ -342,6 +362,8 @@ Partial Public Class QSO_List
 
 
                 G.Dispose()
+                ' The card before this one is no longer shown.
+                If PctQSL.Image IsNot Nothing Then PctQSL.Image.Dispose()
                 PctQSL.Image = myimage
                 Dim FileName As String
                 Dim FileName2 As String
@@ -362,7 +384,8 @@ Partial Public Class QSO_List
                 Try
                     PctQSL.Image.Save(new_jpg_file, Imaging.ImageFormat.Jpeg)
                 Catch ex As Exception
-
+                    ' A card that can't be saved stops the run; the handler below reports it.
+                    Throw
                 End Try
 
 
@@ -399,7 +422,8 @@ Partial Public Class QSO_List
             PctQSL.Visible = False
 
         Catch ex As Exception
-
+            MsgBox("File eQSL gagal dibuat" & vbCrLf & ex.Message, MsgBoxStyle.Critical)
+            Exit Sub
         End Try
         MsgBox("File eQSL sudah terbentuk di folder " & "/" & my_call_act & "_" & TxtFolderQSL.Text)
     End Sub
@@ -494,11 +518,12 @@ Partial Public Class QSO_List
             End If
             message.Body = emailMessage
 
-            ' sends the message
+            ' sends the message; a failure goes to the handler below, which tells the user
             Try
                 loginInfo.Send(message)
-            Catch ex As Exception
-
+            Finally
+                ' Disposing the message closes the card file it attached.
+                message.Dispose()
             End Try
             Return
 
@@ -524,6 +549,7 @@ Partial Public Class QSO_List
         Dim dataStream1 As Stream = response1.GetResponseStream()
         Dim reader1 As New StreamReader(dataStream1)
         Dim responseFromServer1 As String = reader1.ReadToEnd()
+        response1.Close()
         Dim user As String
         Dim pass As String
         Dim RSearch As String
@@ -548,6 +574,7 @@ Partial Public Class QSO_List
         Dim dataStream As Stream = response.GetResponseStream()
         Dim reader As New StreamReader(dataStream)
         Dim responseFromServer As String = reader.ReadToEnd()
+        response.Close()
 
         RSearch = "<Key>"
         REndSearch = "</Key"
@@ -563,6 +590,7 @@ Partial Public Class QSO_List
         Dim dataStream2 As Stream = response2.GetResponseStream()
         Dim reader2 As New StreamReader(dataStream2)
         Dim responseFromServer2 As String = reader2.ReadToEnd()
+        response2.Close()
 
         Dim panjang2 As Integer
         panjang2 = responseFromServer2.Length

@@ -37,6 +37,7 @@ Partial Public Class QSO_List
 
         If OFD.ShowDialog() = DialogResult.OK Then
             MyStream = OFD.OpenFile()
+            MyStream.Close()
             source_folder = OFD.FileName.ToString()
 
             If source_folder <> "" Then
@@ -61,7 +62,8 @@ Partial Public Class QSO_List
         Dim filepath As String = directory
 
         Dim filestream As IO.StreamWriter
-        filestream = New IO.StreamWriter(my_call_act + "_import.adi")
+        ' Written where BtnProcess reads it (import_file), whatever the current folder is.
+        filestream = New IO.StreamWriter(filepath + "\" + my_call_act + "_import.adi")
 
         Dim awal, akhir As String
 
@@ -135,7 +137,7 @@ Partial Public Class QSO_List
                 If rawline.ToLower.IndexOf("<time_on:") > -1 Then
                     ligne_print = ligne_print + rawline
                     posisi = rawline.ToLower.IndexOf("<time_on:") + 11
-                    mslot = rawline.Substring(9, 1)
+                    mslot = rawline.Substring(posisi - 2, 1)
                     time_qso = rawline.Substring(posisi, mslot)
                 End If
                 If rawline.ToLower.IndexOf("<freq:") > -1 Then
@@ -223,6 +225,7 @@ Partial Public Class QSO_List
             adapter.Fill(ds, "QSO")
         Catch ex As SQLiteException
             MsgBox(ex.ToString)
+            Exit Sub
         Finally
             sqlConnection.Close()
         End Try
@@ -299,9 +302,13 @@ Partial Public Class QSO_List
             End If
             If rawline.IndexOf("<freq:") > -1 Then
                 posisi = rawline.IndexOf("<freq:") + 6
-                panjang = Val(rawline.Substring(posisi, 1))
+                panjang = Val(rawline.Substring(posisi, 2))
 
-                text = rawline.Substring(posisi + 2, panjang) + "000"
+                If panjang < 10 Then
+                    text = rawline.Substring(posisi + 2, panjang) + "000"
+                Else
+                    text = rawline.Substring(posisi + 3, panjang) + "000"
+                End If
                 Dim idx As Integer
                 idx = text.IndexOf(".")
                 If idx > 0 Then
@@ -385,12 +392,13 @@ Partial Public Class QSO_List
 
         Try
             Dim rec_data As Byte() = receivingUdpClient.Receive(RemoteIpEndPoint)
-            LblIP.Text = RemoteIpEndPoint.Address.ToString
+            ' This runs on the receive thread: the controls are set on the window's thread.
+            Me.Invoke(Sub() LblIP.Text = RemoteIpEndPoint.Address.ToString)
 
             Dim cs As New BitArray(rec_data)
-            LblReceive.Text = cs.ToString
+            Me.Invoke(Sub() LblReceive.Text = cs.ToString)
 
-            ChkListening.ForeColor = Color.Green
+            Me.Invoke(Sub() ChkListening.ForeColor = Color.Green)
             real_data = ""
             Dim sdata As String = System.Text.Encoding.Unicode.GetString(rec_data)
             real_data = real_data & (New String(System.Text.Encoding.ASCII.GetChars(rec_data)) & """")
@@ -404,6 +412,11 @@ Partial Public Class QSO_List
             NewInitialize()
 
         Catch ex As Exception
+            ' While listening, what went wrong is shown, and the next receive waits a second.
+            If receivingUdpClient IsNot Nothing Then
+                Me.BeginInvoke(Sub() TxtResult.Text = ex.Message)
+                Thread.Sleep(1000)
+            End If
             NewInitialize()
         End Try
     End Sub
@@ -412,7 +425,7 @@ Partial Public Class QSO_List
         ' Unchecking ChkListening closes the port and clears receivingUdpClient; then no new thread
         ' is started.
         If receivingUdpClient Is Nothing Then Exit Sub
-        LblReceive.Text = "Thread reinitialized"
+        Me.BeginInvoke(Sub() LblReceive.Text = "Thread reinitialized")
         ThreadReceive = New Threading.Thread(AddressOf ReceiveMessages)
         ThreadReceive.Start()
     End Sub
@@ -522,7 +535,7 @@ Partial Public Class QSO_List
                 part1 = part2 - str
                 id_ = real_data.Substring(str, part1)
 
-                TxtResult.Text = datetime_
+                Me.Invoke(Sub() TxtResult.Text = datetime_)
                 Add_Listen()
             End If
         Else
@@ -532,12 +545,12 @@ Partial Public Class QSO_List
                 part2 = real_data.IndexOf("<TIME_ON:6>")
                 str = str + 12
                 part1 = part2 - str
-                datetime_ = real_data.Substring(str, part1)
+                datetime_ = real_data.Substring(str, 8)
                 str = real_data.IndexOf("<TIME_ON:6>")
                 part2 = real_data.IndexOf("<QSO_DATE_OFF:8>")
                 str = str + 11
                 part1 = part2 - str
-                datetime_ += real_data.Substring(str, part1)
+                datetime_ += real_data.Substring(str, 6)
                 datetime_ = datetime_.Replace(" ", "")
             End If
             If real_data.IndexOf("<CALL:") > -1 Then
@@ -631,7 +644,7 @@ Partial Public Class QSO_List
                 End If
             End If
             If real_data.IndexOf("<EOR>") > -1 Then
-                TxtResult.Text = datetime_
+                Me.Invoke(Sub() TxtResult.Text = datetime_)
                 Add_Listen()
                 real_data = ""
             End If

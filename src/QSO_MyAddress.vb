@@ -58,6 +58,8 @@ Public Class QSO_MyAddress
             RtbAlamat.Text = RtbAlamat.Text + sLine & vbNewLine
         Loop While Not sLine Is Nothing
         objReader.Close()
+        ' The box holds the lines with no newline after the last, as Save adds its own.
+        RtbAlamat.Text = RtbAlamat.Text.TrimEnd(ControlChars.Cr, ControlChars.Lf)
 
         If My.Computer.Keyboard.AltKeyDown Then
             Me.ClientSize = New Size(Me.ClientSize.Width, BtnUpgrade.Bottom + 12)

@@ -16,7 +16,8 @@ Public Class QSO_SeeQSL
             Me.Width = 500
         End If
 
-        PictQSL.Image = Image.FromFile(new_jpg_file)
+        ' Read from a copy in memory, so the card file is not held open after the window closes.
+        PictQSL.Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(new_jpg_file)))
 
     End Sub
 

@@ -114,6 +114,11 @@ Public Class ExportTests
         shown = ""
         list.BtnCreateQSL.PerformClick()
         Assert.True(File.Exists(shown))
+
+        ' Without the address there is no card, and the user is told so.
+        File.Delete(my_call_act & "_alamat.txt")
+        list.BtnCreateQSL.PerformClick()
+        Assert.Contains("gagal", Ui.Messages.Last())
         list.Close()
     End Sub
 
@@ -129,6 +134,12 @@ Public Class ExportTests
             cn.Open()
             Assert.Equal(3L, New SQLiteCommand("SELECT COUNT(*) FROM qso_" & my_call_act, cn).ExecuteScalar())
         End Using
+
+        ' A file where the folder should be: no backup, and no success either.
+        IO.Directory.Delete(my_call_act & "_Backup", True)
+        File.WriteAllText(my_call_act & "_Backup", "")
+        list.BtnCall.PerformClick()
+        Assert.Contains("Backup Failed!", Ui.Messages.Last())
         list.Close()
     End Sub
 
@@ -146,7 +157,14 @@ Public Class ExportTests
         list = ListOf(0)
         list.DTP_Awal.Value = QsoTime.Date
         list.DTP_akhir.Value = QsoTime.Date.AddDays(1)
-        Import(list, adif)
+        ' The current folder may have moved since the start (a file dialog moves it on Windows).
+        Dim program As String = IO.Directory.GetCurrentDirectory()
+        IO.Directory.SetCurrentDirectory(IO.Directory.CreateDirectory("elsewhere").FullName)
+        Try
+            Import(list, adif)
+        Finally
+            IO.Directory.SetCurrentDirectory(program)
+        End Try
         Assert.Contains("(2 records added)", Ui.Messages.Last())
         Dim qso = Ui.Rows("SELECT * FROM qso_ ORDER BY date_qso").Rows
         Assert.Equal({"K0AA", "K1AA"}, qso.Cast(Of DataRow).Select(Function(r) r("callsign")))
@@ -164,9 +182,9 @@ Public Class ExportTests
     Public Sub ImportReadsRecordsOverSeveralLinesAndKeepsTheDateRange()
         Dim list = ListOf(0)
         File.WriteAllLines("other.adi", {"Other logger", "<EOH>",
-            "<CALL:5>JA1XY", "<QSO_DATE:8>20261215", "<TIME_ON:6>093000", "<BAND:3>40m", "<FREQ:5>7.074", "<MODE:3>FT8", "<RST_SENT:3>-10", "<EOR>",
+            "<CALL:5>JA1XY", "<QSO_DATE:8>20261215 <TIME_ON:6>093000", "<BAND:3>40m", "<FREQ:5>7.074", "<MODE:3>FT8", "<RST_SENT:3>-10", "<EOR>",
             "<CALL:5>VK2AB", "<QSO_DATE:8>20261110", "<TIME_ON:4>0800", "<BAND:3>20m", "<FREQ:6>14.074", "<MODE:2>CW", "<EOR>",
-            "<CALL:10>PA/W1AW/QRP <QSO_DATE:8>20261215 <TIME_ON:6>100000 <BAND:3>20m <FREQ:6>14.200 <MODE:3>SSB <EOR>"})
+            "<CALL:10>PA/W1AW/QRP <QSO_DATE:8>20261215 <TIME_ON:6>100000 <BAND:3>20m <FREQ:10>14.2001234 <MODE:3>SSB <EOR>"})
         list.DTP_Awal.Value = QsoTime.Date
         list.DTP_akhir.Value = QsoTime.Date.AddDays(1)
         Import(list, IO.Path.GetFullPath("other.adi"))
@@ -175,6 +193,7 @@ Public Class ExportTests
         Assert.Equal({"JA1XY", "PA/W1AW/QR"}, qso.Cast(Of DataRow).Select(Function(r) r("callsign")))
         Assert.Equal("-10", qso(0)("rst"))
         Assert.Equal("20261215093000", qso(0)("date_qso"))
+        Assert.Equal("14.200", qso(1)("frequency"))
         list.Close()
     End Sub
 End Class

@@ -33,6 +33,8 @@ Public Class ListenRadioTests
         Dim list = Ui.OpenList()
         Dim calls = Function() String.Join(" ", list.lvList.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).OrderBy(Function(c) c))
         Dim t As Date = Date.UtcNow.AddMinutes(-10)
+        ' The receive thread sets the window's controls only through the window's thread.
+        Control.CheckForIllegalCrossThreadCalls = True
         list.ChkListening.Checked = True
 
         Send(list, Contact("contactinfo", t, "W1AW", "1407400"), Function() calls() = "W1AW")
@@ -57,6 +59,7 @@ Public Class ListenRadioTests
         Send(list, Adif(t.AddMinutes(4)).Replace("<call:4>K1JT ", ""), Function() list.lvList.Items.Count = 4)
         Assert.Equal("", Ui.Rows("SELECT callsign FROM qso_ WHERE date_qso = '" & t.AddMinutes(4).ToString("yyyyMMddHHmm") & "30'").Rows(0)(0))
         list.Close()
+        Control.CheckForIllegalCrossThreadCalls = False
     End Sub
 
     <Fact>

@@ -19,6 +19,7 @@ Public Class LogTests
         data.TxtFreq.Text = "7.074"
         Ui.Raise(data, "TxtFreq_LostFocus", EventArgs.Empty)
         Assert.Equal("40m", data.TxtBand.Text)
+        Ui.Raise(data, "TxtBand_LostFocus", EventArgs.Empty)
         data.CboMode.Text = "FT8"
         Ui.Raise(data, "TxtMyRST_KeyPress", New KeyPressEventArgs(ChrW(13)))
         Assert.Equal(1, Ui.Rows("SELECT * FROM qso_ WHERE callsign = 'W1AW' AND band = '40m' AND unixdate = 1797296520").Rows.Count)
@@ -28,6 +29,10 @@ Public Class LogTests
         Assert.Contains("Data Dupe", Ui.Messages.Last())
         data.btnSave.PerformClick()
         Assert.Contains("Duplikat Data", Ui.Messages.Last())
+        ' The next contact saves: the one that failed is not tried again.
+        data.TxtCallsign.Text = "K1ABC"
+        data.btnSave.PerformClick()
+        Assert.Equal(1, Ui.Rows("SELECT * FROM qso_ WHERE callsign = 'K1ABC'").Rows.Count)
         data.Close()
     End Sub
 
@@ -44,22 +49,30 @@ Public Class LogTests
     <Fact>
     Public Sub LeftClickEditsAndRightClickDeletes()
         Ui.NewStation()
-        Ui.AddQso("W1AW", Date.UtcNow.AddMinutes(-2), "14.074", "FT8")
-        Ui.AddQso("K1ABC", Date.UtcNow.AddMinutes(-1), "14.074", "FT8")
+        Dim t As Date = Date.UtcNow.AddMinutes(-1)
+        Ui.AddQso("W1AW", t.AddMinutes(-1), "14.074", "FT8")
+        Ui.AddQso("K1ABC", t, "14.074", "FT8")
+        Ui.AddQso("JA1XY", t, "14.074", "FT8")
         Dim list = Ui.OpenList()
         Ui.WhenShown(Of QSO_Data)(Sub(f)
                                       f.TxtOperator.Text = "Hiram"
+                                      f.DTP_Tanggal.Value = f.DTP_Tanggal.Value.AddSeconds(-20)
                                       f.btnSave.PerformClick()
                                       f.Close()
                                   End Sub)
-        list.lvList.Items(1).Selected = True
+        list.lvList.Items(2).Selected = True
         Ui.Raise(list, "lvList_Click", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-        Assert.Equal("Hiram", Ui.Rows("SELECT operator FROM qso_ WHERE callsign = 'W1AW'").Rows(0)(0))
+        Dim edited = Ui.Rows("SELECT operator, date_qso, unixdate FROM qso_ WHERE callsign = 'W1AW'").Rows(0)
+        Assert.Equal("Hiram", edited(0))
+        Assert.Equal(TimeToUnix(Date.ParseExact(edited(1), "yyyyMMddHHmmss", Nothing)), edited(2))
 
+        ' Of two QSOs at the same second, only the one clicked goes.
         list.lvList.Items(0).Selected = True
+        Dim deleted As String = list.lvList.Items(0).SubItems(1).Text
         Ui.Raise(list, "lvList_Click", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
         Assert.Contains("Record is deleted.", Ui.Messages.Last())
-        Assert.Equal({"W1AW"}, list.lvList.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+        Assert.Equal(2, list.lvList.Items.Count)
+        Assert.DoesNotContain(deleted, list.lvList.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
         list.Close()
     End Sub
 
@@ -96,7 +109,7 @@ Public Class LogTests
     End Sub
 
     <Fact>
-    Public Sub OnlineBoxAsksFirstAndTheDataWindowFindsNoInternet()
+    Public Sub OnlineBoxAsksFirstAndTheDataWindowFindsNoInternetAndItsLookupsEndQuietly()
         Ui.NewStation()
         Dim list = Ui.OpenList()
         Ui.Answer = DialogResult.Cancel
@@ -112,6 +125,14 @@ Public Class LogTests
         Assert.Equal("Internet tidak tersedia", data.LblInternet.Text)
         Assert.False(data.ChkInternet.Checked)
         Assert.False(konek_internet)
+
+        ' Online again, a QRZ session that can't be reached leaves the address empty.
+        data.ChkInternet.Checked = True
+        qrz_open = True
+        data.TxtCallsign.Text = "W1AW"
+        Ui.Raise(data, "TxtCallsign_LostFocus", EventArgs.Empty)
+        qrz_open = False
+        Assert.Equal("", data.RtbAddress.Text)
         data.Close()
         list.Close()
     End Sub

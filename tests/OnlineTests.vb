@@ -126,6 +126,16 @@ Public Class OnlineTests
         Assert.Contains("Cc: copy@mail.example", text)
         Assert.Contains("content-type: image/jpeg", text.ToLower())
         Assert.Empty(IO.Directory.GetFiles(IO.Path.Combine(StandIn.Stubs, "received", "smtp"), "*zz9zzz*"))
+
+        ' With the mail server out of reach, the user is told the card was not sent.
+        Dim hosts As String = File.ReadAllText("/etc/hosts")
+        File.WriteAllText("/etc/hosts", hosts.Replace(" smtp.gmail.com", ""))
+        Try
+            list.BtnCreateQSL.PerformClick()
+        Finally
+            File.WriteAllText("/etc/hosts", hosts)
+        End Try
+        Assert.Contains(Ui.Messages, Function(m) m.Contains("Failed sending E-mail"))
         list.Close()
     End Sub
 
