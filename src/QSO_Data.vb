@@ -35,7 +35,7 @@ Friend Class QSO_Data
     'Kirim ke radio
     Public ThreadReceive As Threading.Thread
 
-    Private Sub QSOAdd_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub QSO_Data_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         DTP_Tanggal.CustomFormat = CustomFormat
         Radio_Ready = True

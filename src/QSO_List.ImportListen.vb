@@ -11,7 +11,7 @@ Partial Public Class QSO_List
         home_call = TxtOperator.Text
 
         BtnProcess.Visible = True
-        If source_folder = "" Then
+        If source_file = "" Then
             BtnBrowse.Visible = True
             BtnBrowse.PerformClick()
         End If
@@ -30,7 +30,6 @@ Partial Public Class QSO_List
 
     Private Sub BtnBrowse_Click(sender As Object, e As EventArgs) Handles BtnBrowse.Click
         Dim MyStream As Stream
-        Dim i As Exception
 
         OFD.FileName = ""
         OFD.Filter = "Text Files (*.adi)|*.adi"
@@ -38,16 +37,16 @@ Partial Public Class QSO_List
         If OFD.ShowDialog() = DialogResult.OK Then
             MyStream = OFD.OpenFile()
             MyStream.Close()
-            source_folder = OFD.FileName.ToString()
+            source_file = OFD.FileName.ToString()
 
-            If source_folder <> "" Then
+            If source_file <> "" Then
                 BtnProcess.Visible = True
             End If
 
             Try
                 MyStream = OFD.OpenFile()
-            Catch i
-                MessageBox.Show("Cannot read file from folder. " & "Original error: " & i.Message)
+            Catch ex As Exception
+                MessageBox.Show("Cannot read file from folder. " & "Original error: " & ex.Message)
             Finally
                 If Not MyStream Is Nothing Then
                     cancel_convert = True
@@ -83,7 +82,7 @@ Partial Public Class QSO_List
         Dim mslot As Integer
 
         Try
-            rawlines = IO.File.ReadAllLines(source_folder)
+            rawlines = IO.File.ReadAllLines(source_file)
 
         Catch ex As Exception
             filestream.Close()
@@ -232,7 +231,7 @@ Partial Public Class QSO_List
 
         Dim tbl As DataTable = ds.Tables("QSO")
         Dim writer As New IO.StreamWriter(my_call_act + "_logdir.txt")
-        writer.WriteLine(source_folder)
+        writer.WriteLine(source_file)
         writer.Close()
 
         Dim text, tanggal, dates, times As String
@@ -430,7 +429,7 @@ Partial Public Class QSO_List
         ThreadReceive.Start()
     End Sub
     Public Sub pilih_data()
-        Dim str As Integer
+        Dim posisi As Integer
         Dim part1 As Integer
         Dim part2 As Integer
         Dim data As String
@@ -449,35 +448,35 @@ Partial Public Class QSO_List
 
         If real_data.IndexOf("<timestamp>") > -1 Then
             If real_data.IndexOf("<timestamp>") > -1 Then 'timestamp
-                str = real_data.IndexOf("<timestamp>")
-                str = str + 11
+                posisi = real_data.IndexOf("<timestamp>")
+                posisi = posisi + 11
                 part1 = 19
-                datetime_ = real_data.Substring(str, part1)
+                datetime_ = real_data.Substring(posisi, part1)
                 datetime_ = datetime_.Replace("-", "")
                 datetime_ = datetime_.Replace(":", "")
                 datetime_ = datetime_.Substring(0, 8) + datetime_.Substring(9, 6)
             End If
             If real_data.IndexOf("<call>") > -1 Then 'call
-                str = real_data.IndexOf("<call>")
+                posisi = real_data.IndexOf("<call>")
                 part2 = real_data.IndexOf("</call>")
-                str = str + 6
-                part1 = part2 - str
-                call_ = real_data.Substring(str, part1)
+                posisi = posisi + 6
+                part1 = part2 - posisi
+                call_ = real_data.Substring(posisi, part1)
             End If
             If real_data.IndexOf("<mycall>") > -1 Then 'mycall
-                str = real_data.IndexOf("<mycall>")
+                posisi = real_data.IndexOf("<mycall>")
                 part2 = real_data.IndexOf("</mycall>")
-                str = str + 8
-                part1 = part2 - str
-                mycall_ = real_data.Substring(str, part1)
+                posisi = posisi + 8
+                part1 = part2 - posisi
+                mycall_ = real_data.Substring(posisi, part1)
             End If
             If real_data.IndexOf("<txfreq>") > -1 Then 'band
                 freq_ = real_data.Replace("txfreq>", "freq>")
-                str = freq_.IndexOf("<freq>")
+                posisi = freq_.IndexOf("<freq>")
                 part2 = freq_.IndexOf("</freq>")
-                str = str + 6
-                part1 = part2 - str
-                freq_ = freq_.Substring(str, part1)
+                posisi = posisi + 6
+                part1 = part2 - posisi
+                freq_ = freq_.Substring(posisi, part1)
                 Dim len As Integer = freq_.Length
                 freq_ = Strings.Left(freq_, len - 2)
 
@@ -487,53 +486,53 @@ Partial Public Class QSO_List
                 band_ = check_band(freq_)
             End If
             If real_data.IndexOf("<mode>") > -1 Then
-                str = real_data.IndexOf("<mode>")
+                posisi = real_data.IndexOf("<mode>")
                 part2 = real_data.IndexOf("</mode>")
-                str = str + 6
-                part1 = part2 - str
-                mode_ = real_data.Substring(str, part1)
+                posisi = posisi + 6
+                part1 = part2 - posisi
+                mode_ = real_data.Substring(posisi, part1)
             End If
             If real_data.IndexOf("<snt>") > -1 Then
-                str = real_data.IndexOf("<snt>")
+                posisi = real_data.IndexOf("<snt>")
                 part2 = real_data.IndexOf("</snt>")
-                str = str + 5
-                part1 = part2 - str
-                send_ = real_data.Substring(str, part1)
+                posisi = posisi + 5
+                part1 = part2 - posisi
+                send_ = real_data.Substring(posisi, part1)
             End If
             If real_data.IndexOf("<rcv>") > -1 Then
-                str = real_data.IndexOf("<rcv>")
+                posisi = real_data.IndexOf("<rcv>")
                 part2 = real_data.IndexOf("</rcv>")
-                str = str + 5
-                part1 = part2 - str
-                rcvd_ = real_data.Substring(str, part1)
+                posisi = posisi + 5
+                part1 = part2 - posisi
+                rcvd_ = real_data.Substring(posisi, part1)
             End If
             If real_data.IndexOf("<sntnr>") > -1 Then
-                str = real_data.IndexOf("<sntnr>")
+                posisi = real_data.IndexOf("<sntnr>")
                 part2 = real_data.IndexOf("</sntnr>")
-                str = str + 7
-                part1 = part2 - str
-                sendnr_ = real_data.Substring(str, part1)
+                posisi = posisi + 7
+                part1 = part2 - posisi
+                sendnr_ = real_data.Substring(posisi, part1)
             End If
             If real_data.IndexOf("<rcvnr>") > -1 Then
-                str = real_data.IndexOf("<rcvnr>")
+                posisi = real_data.IndexOf("<rcvnr>")
                 part2 = real_data.IndexOf("</rcvnr>")
-                str = str + 7
-                part1 = part2 - str
-                rcvdnr_ = real_data.Substring(str, part1)
+                posisi = posisi + 7
+                part1 = part2 - posisi
+                rcvdnr_ = real_data.Substring(posisi, part1)
             End If
             If real_data.IndexOf("<gridsquare>") > -1 Then
-                str = real_data.IndexOf("<gridsquare>")
+                posisi = real_data.IndexOf("<gridsquare>")
                 part2 = real_data.IndexOf("</gridsquare>")
-                str = str + 12
-                part1 = part2 - str
-                gridsquare_ = real_data.Substring(str, part1)
+                posisi = posisi + 12
+                part1 = part2 - posisi
+                gridsquare_ = real_data.Substring(posisi, part1)
             End If
             If real_data.IndexOf("<ID>") > -1 Then
-                str = real_data.IndexOf("<ID>")
+                posisi = real_data.IndexOf("<ID>")
                 part2 = real_data.IndexOf("</ID>")
-                str = str + 4
-                part1 = part2 - str
-                id_ = real_data.Substring(str, part1)
+                posisi = posisi + 4
+                part1 = part2 - posisi
+                id_ = real_data.Substring(posisi, part1)
 
                 Me.Invoke(Sub() TxtResult.Text = datetime_)
                 Add_Listen()
@@ -541,106 +540,106 @@ Partial Public Class QSO_List
         Else
             real_data = real_data.ToUpper
             If real_data.IndexOf("<QSO_DATE:8>") > -1 Then
-                str = real_data.IndexOf("<QSO_DATE:8>")
+                posisi = real_data.IndexOf("<QSO_DATE:8>")
                 part2 = real_data.IndexOf("<TIME_ON:6>")
-                str = str + 12
-                part1 = part2 - str
-                datetime_ = real_data.Substring(str, 8)
-                str = real_data.IndexOf("<TIME_ON:6>")
+                posisi = posisi + 12
+                part1 = part2 - posisi
+                datetime_ = real_data.Substring(posisi, 8)
+                posisi = real_data.IndexOf("<TIME_ON:6>")
                 part2 = real_data.IndexOf("<QSO_DATE_OFF:8>")
-                str = str + 11
-                part1 = part2 - str
-                datetime_ += real_data.Substring(str, 6)
+                posisi = posisi + 11
+                part1 = part2 - posisi
+                datetime_ += real_data.Substring(posisi, 6)
                 datetime_ = datetime_.Replace(" ", "")
             End If
             If real_data.IndexOf("<CALL:") > -1 Then
-                str = real_data.IndexOf("<CALL:") + 6
-                part1 = Val(real_data.Substring(str, 2))
+                posisi = real_data.IndexOf("<CALL:") + 6
+                part1 = Val(real_data.Substring(posisi, 2))
                 If part1 < 10 Then
-                    call_ = real_data.Substring(str + 2, part1)
+                    call_ = real_data.Substring(posisi + 2, part1)
                 Else
-                    call_ = real_data.Substring(str + 3, part1)
+                    call_ = real_data.Substring(posisi + 3, part1)
                 End If
             End If
             If real_data.IndexOf("<STATION_CALLSIGN:") > -1 Then
-                str = real_data.IndexOf("<STATION_CALLSIGN:") + 18
-                part1 = Val(real_data.Substring(str, 2))
+                posisi = real_data.IndexOf("<STATION_CALLSIGN:") + 18
+                part1 = Val(real_data.Substring(posisi, 2))
                 If part1 < 10 Then
-                    mycall_ = real_data.Substring(str + 2, part1)
+                    mycall_ = real_data.Substring(posisi + 2, part1)
                 Else
-                    mycall_ = real_data.Substring(str + 3, part1)
+                    mycall_ = real_data.Substring(posisi + 3, part1)
                 End If
             End If
 
             If real_data.IndexOf("<BAND:") > -1 Then
-                str = real_data.IndexOf("<BAND:") + 6
-                part1 = Val(real_data.Substring(str, 2))
+                posisi = real_data.IndexOf("<BAND:") + 6
+                part1 = Val(real_data.Substring(posisi, 2))
                 If part1 < 10 Then
-                    band_ = real_data.Substring(str + 2, part1)
+                    band_ = real_data.Substring(posisi + 2, part1)
                 Else
-                    band_ = real_data.Substring(str + 3, part1)
+                    band_ = real_data.Substring(posisi + 3, part1)
                 End If
             End If
             If real_data.IndexOf("<FREQ:") > -1 Then
-                str = real_data.IndexOf("<FREQ:") + 6
-                part1 = Val(real_data.Substring(str, 2))
+                posisi = real_data.IndexOf("<FREQ:") + 6
+                part1 = Val(real_data.Substring(posisi, 2))
                 If part1 < 10 Then
-                    freq_ = real_data.Substring(str + 2, part1)
+                    freq_ = real_data.Substring(posisi + 2, part1)
                 Else
-                    freq_ = real_data.Substring(str + 3, part1)
+                    freq_ = real_data.Substring(posisi + 3, part1)
                 End If
                 freq_ = freq_.Replace(",", ".")
                 freq_ = Strings.Left(freq_, Len(freq_) - 3)
             End If
             If real_data.IndexOf("<MODE:") > -1 Then
-                str = real_data.IndexOf("<MODE:") + 6
-                part1 = Val(real_data.Substring(str, 2))
+                posisi = real_data.IndexOf("<MODE:") + 6
+                part1 = Val(real_data.Substring(posisi, 2))
                 If part1 < 10 Then
-                    mode_ = real_data.Substring(str + 2, part1)
+                    mode_ = real_data.Substring(posisi + 2, part1)
                 Else
-                    mode_ = real_data.Substring(str + 3, part1)
+                    mode_ = real_data.Substring(posisi + 3, part1)
                 End If
                 If real_data.IndexOf("<SUBMODE:") > -1 Then
-                    str = real_data.IndexOf("<SUBMODE:") + 9
-                    part1 = Val(real_data.Substring(str, 2))
-                    mode_ = real_data.Substring(str + 2, part1)
+                    posisi = real_data.IndexOf("<SUBMODE:") + 9
+                    part1 = Val(real_data.Substring(posisi, 2))
+                    mode_ = real_data.Substring(posisi + 2, part1)
                 End If
             End If
 
             If real_data.IndexOf("<RST_SENT:") > -1 Then
-                str = real_data.IndexOf("<RST_SENT:") + 10
-                part1 = Val(real_data.Substring(str, 2))
+                posisi = real_data.IndexOf("<RST_SENT:") + 10
+                part1 = Val(real_data.Substring(posisi, 2))
                 If part1 < 10 Then
-                    send_ = real_data.Substring(str + 2, part1)
+                    send_ = real_data.Substring(posisi + 2, part1)
                 Else
-                    send_ = real_data.Substring(str + 3, part1)
+                    send_ = real_data.Substring(posisi + 3, part1)
                 End If
             End If
             If real_data.IndexOf("<RST_RCVD:") > -1 Then
-                str = real_data.IndexOf("<RST_RCVD:") + 10
-                part1 = Val(real_data.Substring(str, 2))
+                posisi = real_data.IndexOf("<RST_RCVD:") + 10
+                part1 = Val(real_data.Substring(posisi, 2))
                 If part1 < 10 Then
-                    rcvd_ = real_data.Substring(str + 2, part1)
+                    rcvd_ = real_data.Substring(posisi + 2, part1)
                 Else
-                    rcvd_ = real_data.Substring(str + 3, part1)
+                    rcvd_ = real_data.Substring(posisi + 3, part1)
                 End If
             End If
             If real_data.IndexOf("<MY_GRIDSQUARE:") > -1 Then
-                str = real_data.IndexOf("<MY_GRIDSQUARE:") + 15
-                part1 = Val(real_data.Substring(str, 2))
+                posisi = real_data.IndexOf("<MY_GRIDSQUARE:") + 15
+                part1 = Val(real_data.Substring(posisi, 2))
                 If part1 < 10 Then
-                    mygrid_ = real_data.Substring(str + 2, part1)
+                    mygrid_ = real_data.Substring(posisi + 2, part1)
                 Else
-                    mygrid_ = real_data.Substring(str + 3, part1)
+                    mygrid_ = real_data.Substring(posisi + 3, part1)
                 End If
             End If
             If real_data.IndexOf("<GRIDSQUARE:") > -1 Then
-                str = real_data.IndexOf("<GRIDSQUARE:") + 12
-                part1 = Val(real_data.Substring(str, 2))
+                posisi = real_data.IndexOf("<GRIDSQUARE:") + 12
+                part1 = Val(real_data.Substring(posisi, 2))
                 If part1 < 10 Then
-                    gridsquare_ = real_data.Substring(str + 2, part1)
+                    gridsquare_ = real_data.Substring(posisi + 2, part1)
                 Else
-                    gridsquare_ = real_data.Substring(str + 3, part1)
+                    gridsquare_ = real_data.Substring(posisi + 3, part1)
                 End If
             End If
             If real_data.IndexOf("<EOR>") > -1 Then

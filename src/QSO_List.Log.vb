@@ -11,7 +11,7 @@ Imports System.Data.OleDb
 Partial Public Class QSO_List
     Inherits System.Windows.Forms.Form
 
-    Private Sub QSOListList_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub QSO_List_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Me.Location = New Point(0, 0)
         Me.DTP_Awal.CustomFormat = QSO_Module.CustomFormat
@@ -24,8 +24,8 @@ Partial Public Class QSO_List
 
         ' In a custom date format the digits 0 and 1 are copied literally. The folder name is the
         ' UTC date as yyyyMMdd followed by "01".
-        curr_date = "yyyyMMdd01"
-        TxtFolderQSL.Text = Format(System.DateTime.Now.ToUniversalTime, curr_date)
+        folder_format = "yyyyMMdd01"
+        TxtFolderQSL.Text = Format(System.DateTime.Now.ToUniversalTime, folder_format)
 
         PctQSL.Visible = False
 
@@ -53,7 +53,7 @@ Partial Public Class QSO_List
         FillList()
     End Sub
 
-    Private Sub lvList_Click(sender As Object, e As MouseEventArgs) Handles lvList.MouseUp
+    Private Sub lvList_MouseUp(sender As Object, e As MouseEventArgs) Handles lvList.MouseUp
 
         Dim dataQSO As QSO_Data
         Dim s_datetime As String
@@ -100,7 +100,7 @@ Partial Public Class QSO_List
 
     End Sub
 
-    Private Sub frmMemberList_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub QSO_List_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         If Me.WindowState = FormWindowState.Minimized Then Exit Sub
         If Me.Width < 550 Then Me.Width = 550
         If Me.Height < 250 Then Me.Height = 250
@@ -303,7 +303,7 @@ Partial Public Class QSO_List
         PictQSL.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(CboPicture.SelectedItem)))
     End Sub
 
-    Private Sub BBtnFileMgmt_Click(sender As Object, e As EventArgs) Handles BtnFileMgmt.Click
+    Private Sub BtnFileMgmt_Click(sender As Object, e As EventArgs) Handles BtnFileMgmt.Click
         QSO_Module.folder_qsl = TxtFolderQSL.Text
         Me.Hide()
         QSO_FileMgmt.ShowDialog()
@@ -602,7 +602,7 @@ Partial Public Class QSO_List
         '   -- Print one page in the report
         '      .Graphics holds the paper's surface
         '      .HasMorePages property tells when done
-        Dim adoRowHeight As Single = 75.0F
+        Dim rowsPerPage As Single = 75.0F
         Dim rowCounter As Single = 0.0F
         Dim textRowsCounter As Integer = 0
         Dim xpos As Single = ev.MarginBounds.Left
@@ -620,7 +620,7 @@ Partial Public Class QSO_List
 
         ' At most 75 records are drawn per page. recordcounter persists across pages and drives
         ' HasMorePages.
-        While textRowsCounter < adoRowHeight
+        While textRowsCounter < rowsPerPage
             If recordcounter = lvList.Items.Count Then
                 rowCounter = rowCounter + Me.FontHeight
                 ev.Graphics.DrawString("___End Of Report___", Me.Font, Brushes.Black, 300 + number, rowCounter)

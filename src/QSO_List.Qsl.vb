@@ -29,7 +29,7 @@ Partial Public Class QSO_List
     End Sub
     Private Sub PD_PrintLabel(ByVal sender As Object, ByVal ev As System.Drawing.Printing.PrintPageEventArgs)
         Dim CPrinterHeight As Single = 55
-        Dim CPrinterWidth As Single = 0
+        Dim LabelTop As Single = 0
         Dim ToprintQty As Integer = 0
         Dim XStart As Single = ev.MarginBounds.Left
         Dim YStart As Single = ev.MarginBounds.Top
@@ -37,7 +37,7 @@ Partial Public Class QSO_List
 
         Dim fB As New Font("Arial", 10)
         Dim LeftCounter As Integer
-        CPrinterWidth = 5
+        LabelTop = 5
 
         If ChkInternet.Checked Then
             Qrz_ada = False
@@ -108,45 +108,45 @@ Partial Public Class QSO_List
             Else
                 ev.HasMorePages = True
             End If
-            CPrinterWidth += (FontHeight * 3)
+            LabelTop += (FontHeight * 3)
             Buff = recordcounter + 1.ToString
 
-            ev.Graphics.DrawString(actualcall, fB, Brushes.Black, 30 + LeftCounter, CPrinterWidth)
-            CPrinterWidth += FontHeight
+            ev.Graphics.DrawString(actualcall, fB, Brushes.Black, 30 + LeftCounter, LabelTop)
+            LabelTop += FontHeight
             ToprintQty += 4
 
             s = lvList.Items(recordcounter).SubItems(3).Text
-            ev.Graphics.DrawString(s, fB, Brushes.Black, 30 + LeftCounter, CPrinterWidth)
-            CPrinterWidth += FontHeight
+            ev.Graphics.DrawString(s, fB, Brushes.Black, 30 + LeftCounter, LabelTop)
+            LabelTop += FontHeight
             ToprintQty += 1
 
             s = lvList.Items(recordcounter).SubItems(4).Text
-            ev.Graphics.DrawString(s, fB, Brushes.Black, 30 + LeftCounter, CPrinterWidth)
-            CPrinterWidth += FontHeight
+            ev.Graphics.DrawString(s, fB, Brushes.Black, 30 + LeftCounter, LabelTop)
+            LabelTop += FontHeight
             ToprintQty += 1
 
             s = lvList.Items(recordcounter).SubItems(5).Text
-            ev.Graphics.DrawString(s, fB, Brushes.Black, 30 + LeftCounter, CPrinterWidth)
+            ev.Graphics.DrawString(s, fB, Brushes.Black, 30 + LeftCounter, LabelTop)
             s += "          "
 
-            CPrinterWidth += FontHeight
+            LabelTop += FontHeight
             ToprintQty += 1
 
 
             s = lvList.Items(recordcounter).SubItems(0).Text
             s = s.Substring(6, 2) & "/" & s.Substring(4, 2) & "/" & s.Substring(0, 4) & " " & s.Substring(8, 2) & ":" & s.Substring(10, 2) & ":" & s.Substring(12, 2)
-            ev.Graphics.DrawString(s, fB, Brushes.Black, 30 + LeftCounter, CPrinterWidth)
-            CPrinterWidth += FontHeight
+            ev.Graphics.DrawString(s, fB, Brushes.Black, 30 + LeftCounter, LabelTop)
+            LabelTop += FontHeight
             ToprintQty += 1
 
             s = lvList.Items(recordcounter).SubItems(1).Text
-            ev.Graphics.DrawString(s, fB, Brushes.Black, 30 + LeftCounter, CPrinterWidth)
+            ev.Graphics.DrawString(s, fB, Brushes.Black, 30 + LeftCounter, LabelTop)
             s = s
             s = Microsoft.VisualBasic.Left(s, 13)
-            CPrinterWidth += FontHeight
+            LabelTop += FontHeight
             ToprintQty += 1
 
-            CPrinterWidth += (FontHeight * 3)
+            LabelTop += (FontHeight * 3)
             ToprintQty += 3
             recordcounter += 1
         End While
@@ -166,11 +166,11 @@ Partial Public Class QSO_List
         Catch ex As Exception
 
         End Try
-        Dim verifikasi As String
-        verifikasi = Format(Now(), "yyyyMMddHHmmss").ToString
+        Dim backup_time As String
+        backup_time = Format(Now(), "yyyyMMddHHmmss").ToString
 
-        Dim 输入 As String
-        输入 = "sqlite3 " & my_call_act & ".QsoLog " & Chr(34) + ".backup '" & directory & "\" & my_call_act & "_Backup\" & my_call_act & ".QsoLog." & verifikasi & "'" + Chr(34)
+        Dim backup_command As String
+        backup_command = "sqlite3 " & my_call_act & ".QsoLog " & Chr(34) + ".backup '" & directory & "\" & my_call_act & "_Backup\" & my_call_act & ".QsoLog." & backup_time & "'" + Chr(34)
         Dim p As New Process
 
         p.StartInfo.FileName = "cmd.exe"
@@ -181,14 +181,14 @@ Partial Public Class QSO_List
         p.Start()
         Dim sw As StreamWriter = p.StandardInput
         Dim sr As StreamReader = p.StandardOutput
-        sw.WriteLine(输入)
+        sw.WriteLine(backup_command)
         sw.Close()
         p.WaitForExit()
         p.Close()
 
         ' Success is the backup file itself: a folder that could not be made or a failed sqlite3
         ' leaves none.
-        If File.Exists(IO.Path.Combine(directory, my_call_act & "_Backup", my_call_act & ".QsoLog." & verifikasi)) Then
+        If File.Exists(IO.Path.Combine(directory, my_call_act & "_Backup", my_call_act & ".QsoLog." & backup_time)) Then
             MsgBox("Backup Created Successfully!", MsgBoxStyle.Information, "Backup")
         Else
             MsgBox("Backup Failed!", MsgBoxStyle.Critical, "Backup")
@@ -471,7 +471,7 @@ Partial Public Class QSO_List
         End If
 
 
-        Dim loginInfo As System.Net.Mail.SmtpClient = New Net.Mail.SmtpClient
+        Dim mailClient As System.Net.Mail.SmtpClient = New Net.Mail.SmtpClient
         ' Create an instance of the smtpclient, make sure you provide your host, username, and password
 
         ' Load out login info
@@ -483,15 +483,15 @@ Partial Public Class QSO_List
         Dim loginpassword As String = mypass
 
         ' Create the smtpclient host, You are going to be using the Gmail smtp server, it needs to be set up to use ssl if you wish to have the same results I did!
-        loginInfo.Host = "smtp.gmail.com"
+        mailClient.Host = "smtp.gmail.com"
 
         Try
             ' Create instance of the mailmessage class
             Dim message As Net.Mail.MailMessage = New Net.Mail.MailMessage()
-            loginInfo.UseDefaultCredentials = False
-            loginInfo.Port = 587  ' // Outgoing External port for Sending email
-            loginInfo.EnableSsl = True ' // (recommended) transmit your password over an encrypted SSL channel
-            loginInfo.Credentials = New System.Net.NetworkCredential(loginname, loginpassword)
+            mailClient.UseDefaultCredentials = False
+            mailClient.Port = 587  ' // Outgoing External port for Sending email
+            mailClient.EnableSsl = True ' // (recommended) transmit your password over an encrypted SSL channel
+            mailClient.Credentials = New System.Net.NetworkCredential(loginname, loginpassword)
             message = New Net.Mail.MailMessage
             ' Set the structure of the message
             message.From = New Net.Mail.MailAddress(emailFrom, "MyLogApps System")
@@ -520,7 +520,7 @@ Partial Public Class QSO_List
 
             ' sends the message; a failure goes to the handler below, which tells the user
             Try
-                loginInfo.Send(message)
+                mailClient.Send(message)
             Finally
                 ' Disposing the message closes the card file it attached.
                 message.Dispose()

@@ -38,7 +38,7 @@ Partial Public Class QSO_List
     Dim file_log_cabrillo As String
     Dim file_log_adif As String
     Dim file_log_csv As String
-    Dim curr_date As String
+    Dim folder_format As String
 
     ''' <summary>
     ''' The encoder and print document are created once with the form and reused, so settings made
@@ -63,7 +63,7 @@ Partial Public Class QSO_List
 
     'CONVERT
     Dim cancel_convert As Boolean = False
-    Dim import_file, source_folder As String
+    Dim import_file, source_file As String
 
     Dim tt As ToolTip
 

@@ -144,7 +144,7 @@ Public Class ExportTests
     End Sub
 
     Private Shared Sub Import(ByVal list As QSO_List, ByVal file As String)
-        GetType(QSO_List).GetField("source_folder", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(list, file)
+        GetType(QSO_List).GetField("source_file", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(list, file)
         list.BtnImport.PerformClick()
     End Sub
 

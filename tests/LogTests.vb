@@ -61,7 +61,7 @@ Public Class LogTests
                                       f.Close()
                                   End Sub)
         list.lvList.Items(2).Selected = True
-        Ui.Raise(list, "lvList_Click", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        Ui.Raise(list, "lvList_MouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
         Dim edited = Ui.Rows("SELECT operator, date_qso, unixdate FROM qso_ WHERE callsign = 'W1AW'").Rows(0)
         Assert.Equal("Hiram", edited(0))
         Assert.Equal(TimeToUnix(Date.ParseExact(edited(1), "yyyyMMddHHmmss", Nothing)), edited(2))
@@ -69,7 +69,7 @@ Public Class LogTests
         ' Of two QSOs at the same second, only the one clicked goes.
         list.lvList.Items(0).Selected = True
         Dim deleted As String = list.lvList.Items(0).SubItems(1).Text
-        Ui.Raise(list, "lvList_Click", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
+        Ui.Raise(list, "lvList_MouseUp", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
         Assert.Contains("Record is deleted.", Ui.Messages.Last())
         Assert.Equal(2, list.lvList.Items.Count)
         Assert.DoesNotContain(deleted, list.lvList.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
