@@ -61,7 +61,7 @@ Friend Class QSO_Data
 
         LblMyCallsign.Text = my_call.ToUpper
         LblDatabase.Text = If(State = FormState.adStateAddMode, "Add Log", "Edit Log")
-        LblQSO_id.Text = If(State = FormState.adStateAddMode, "", "")
+        LblQSO_id.Text = ""
 
         'Koneksi Sqlite
         cnQSO = New SQLiteConnection()
@@ -120,18 +120,16 @@ Friend Class QSO_Data
                 ' which the SQLiteException handler does not catch.
                 Dim dTime As DateTime = DateTime.ParseExact(date_qso, "yyyyMMddHHmmss", CultureInfo.InvariantCulture)
                 DTP_Tanggal.Value = dTime
-                ' IsDBNull's Boolean is turned into "True" or "False" and converted back for the
-                ' test, so the condition is just whether the column is null.
-                TxtCallsign.Text = If(IsDBNull(dt.Rows(0).Item("callsign")).ToString, "", dt.Rows(0).Item("callsign"))
-                TxtOperator.Text = IIf(IsDBNull(dt.Rows(0).Item("operator")).ToString, "", dt.Rows(0).Item("operator"))
-                TxtBand.Text = IIf(IsDBNull(dt.Rows(0).Item("band")).ToString, "", dt.Rows(0).Item("band"))
-                TxtFreq.Text = IIf(IsDBNull(dt.Rows(0).Item("frequency")).ToString, "", dt.Rows(0).Item("frequency"))
-                CboMode.Text = IIf(IsDBNull(dt.Rows(0).Item("mode")).ToString, "", dt.Rows(0).Item("mode"))
-                TxtRST.Text = IIf(IsDBNull(dt.Rows(0).Item("rst")).ToString, "", dt.Rows(0).Item("rst"))
-                TxtStx.Text = IIf(IsDBNull(dt.Rows(0).Item("stx")).ToString, "", dt.Rows(0).Item("stx"))
-                TxtSrx.Text = IIf(IsDBNull(dt.Rows(0).Item("srx")).ToString, "", dt.Rows(0).Item("srx"))
-                LblMyCallsign.Text = IIf(IsDBNull(dt.Rows(0).Item("my_callsign")).ToString, "", dt.Rows(0).Item("my_callsign"))
-                TxtMyRST.Text = IIf(IsDBNull(dt.Rows(0).Item("my_rst")).ToString, "", dt.Rows(0).Item("my_rst"))
+                TxtCallsign.Text = If(IsDBNull(dt.Rows(0).Item("callsign")), "", dt.Rows(0).Item("callsign"))
+                TxtOperator.Text = IIf(IsDBNull(dt.Rows(0).Item("operator")), "", dt.Rows(0).Item("operator"))
+                TxtBand.Text = IIf(IsDBNull(dt.Rows(0).Item("band")), "", dt.Rows(0).Item("band"))
+                TxtFreq.Text = IIf(IsDBNull(dt.Rows(0).Item("frequency")), "", dt.Rows(0).Item("frequency"))
+                CboMode.Text = IIf(IsDBNull(dt.Rows(0).Item("mode")), "", dt.Rows(0).Item("mode"))
+                TxtRST.Text = IIf(IsDBNull(dt.Rows(0).Item("rst")), "", dt.Rows(0).Item("rst"))
+                TxtStx.Text = IIf(IsDBNull(dt.Rows(0).Item("stx")), "", dt.Rows(0).Item("stx"))
+                TxtSrx.Text = IIf(IsDBNull(dt.Rows(0).Item("srx")), "", dt.Rows(0).Item("srx"))
+                LblMyCallsign.Text = IIf(IsDBNull(dt.Rows(0).Item("my_callsign")), "", dt.Rows(0).Item("my_callsign"))
+                TxtMyRST.Text = IIf(IsDBNull(dt.Rows(0).Item("my_rst")), "", dt.Rows(0).Item("my_rst"))
                 ' ToString turns a null unixdate into an empty string.
                 LblUnix.Text = dt.Rows(0).Item("unixdate").ToString
                 TxtCallsign.Select()
@@ -397,7 +395,6 @@ Friend Class QSO_Data
         Dim receiveStream As System.IO.Stream
         Dim readStream As System.IO.StreamReader
 
-        Dim reader As System.IO.StreamReader = Nothing
         Dim sourcode As String = ""
 
         Try
@@ -424,8 +421,8 @@ Friend Class QSO_Data
 
         Dim Namabold_len As Integer
 
-        START_TAG = "<div class=" & Chr(34) & "title-meta" & Chr(34) & ">" & "Nama Pemilik <i>(Full name)</i> :</div>"
-        START_TAG2 = "<div class=" & Chr(34) & "title-meta" & Chr(34) & ">" & "Penggunaan Stasiun <i>(Full name)</i> :</div>"
+        START_TAG = "<div class=" & ControlChars.Quote & "title-meta" & ControlChars.Quote & ">" & "Nama Pemilik <i>(Full name)</i> :</div>"
+        START_TAG2 = "<div class=" & ControlChars.Quote & "title-meta" & ControlChars.Quote & ">" & "Penggunaan Stasiun <i>(Full name)</i> :</div>"
         pa = sourcode.IndexOf(START_TAG)
         pb = sourcode.IndexOf(START_TAG2)
         ' The sum is -2 when neither tag is found. If one tag is found at position n, the sum is n
@@ -447,7 +444,7 @@ Friend Class QSO_Data
             ' and Substring(1, ...) drops the leading character. If END_TAG is missing, p2 is -1
             ' and Substring throws.
             Result = sourcode.Substring(p + Namabold_len, p2 - p)
-            Result = Result.Replace("<div class=" & Chr(34) & "meta-details" & Chr(34) & ">", "")
+            Result = Result.Replace("<div class=" & ControlChars.Quote & "meta-details" & ControlChars.Quote & ">", "")
             Result = Result.Replace("<b>", "")
             Result = Result.Replace("</b>", "")
             p2 = Result.IndexOf("</div>")
@@ -531,7 +528,6 @@ Friend Class QSO_Data
             Dim readStream As System.IO.StreamReader
 
             request = System.Net.WebRequest.Create("https://xmldata.qrz.com/xml/current/?s=" & qrz_key & ";callsign=" & s_callsign)
-            Dim reader As System.IO.StreamReader = Nothing
             Dim sourcode As String
             ' A lookup that fails on the network ends like one without a session.
             Try
@@ -549,9 +545,6 @@ Friend Class QSO_Data
             Dim START_TAG As String
             Dim END_TAG As String
             Dim Result As String
-            Dim Len_Result As Integer
-
-            Len_Result = sourcode.Length
 
             START_TAG = "<name_fmt>"
             p = sourcode.IndexOf(START_TAG)
@@ -793,7 +786,7 @@ Friend Class QSO_Data
 
     Private Sub TxtMyRST_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtMyRST.KeyPress
         ' Enter in the last report field saves the contact.
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             btnSave.PerformClick()
         End If
     End Sub

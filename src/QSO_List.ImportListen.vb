@@ -37,7 +37,7 @@ Partial Public Class QSO_List
         If OFD.ShowDialog() = DialogResult.OK Then
             MyStream = OFD.OpenFile()
             MyStream.Close()
-            source_file = OFD.FileName.ToString()
+            source_file = OFD.FileName
 
             If source_file <> "" Then
                 BtnProcess.Visible = True
@@ -53,7 +53,6 @@ Partial Public Class QSO_List
                     MyStream.Close()
                 End If
             End Try
-            Dim okay As Boolean = True
         End If
     End Sub
 
@@ -67,15 +66,13 @@ Partial Public Class QSO_List
         Dim awal, akhir As String
 
         Dim date_qso, time_qso As String
-        Dim posisi, panjang As Integer
+        Dim posisi As Integer
 
-        Dim rawstring As String
-
-        Dim ligne_print, new_ligne_print As String
+        Dim ligne_print As String
         Dim jumlah_qso As Integer
 
-        awal = Format(DTP_Awal.Value.ToString("yyyyMMddHHmmss"), "")
-        akhir = Format(DTP_akhir.Value.ToString("yyyyMMddHHmmss"), "")
+        awal = DTP_Awal.Value.ToString("yyyyMMddHHmmss")
+        akhir = DTP_akhir.Value.ToString("yyyyMMddHHmmss")
 
         Dim rawlines() As String    ' Array to hold all the lines read from the file.
         Dim rawline As String
@@ -234,7 +231,7 @@ Partial Public Class QSO_List
         writer.WriteLine(source_file)
         writer.Close()
 
-        Dim text, tanggal, dates, times As String
+        Dim text, dates, times As String
         Dim posisi, panjang As Integer
 
         For Each rawline In rawlines
@@ -270,13 +267,13 @@ Partial Public Class QSO_List
                 posisi = rawline.IndexOf("<rst_sent:") + 10
                 panjang = Val(rawline.Substring(posisi, 1))
                 text = rawline.Substring(posisi + 2, panjang)
-                newRow("rst") = text.ToString
+                newRow("rst") = text
             End If
             If rawline.IndexOf("<rst_rcvd:") > -1 Then
                 posisi = rawline.IndexOf("<rst_rcvd:") + 10
                 panjang = Val(rawline.Substring(posisi, 1))
                 text = rawline.Substring(posisi + 2, panjang)
-                newRow("my_rst") = text.ToString
+                newRow("my_rst") = text
             End If
             If rawline.IndexOf("<qso_date:") > -1 Then
                 posisi = rawline.IndexOf("<qso_date:") + 10
@@ -399,7 +396,6 @@ Partial Public Class QSO_List
 
             Me.Invoke(Sub() ChkListening.ForeColor = Color.Green)
             real_data = ""
-            Dim sdata As String = System.Text.Encoding.Unicode.GetString(rec_data)
             real_data = real_data & (New String(System.Text.Encoding.ASCII.GetChars(rec_data)) & """")
 
             real_data = real_data + (ControlChars.CrLf)
@@ -432,9 +428,6 @@ Partial Public Class QSO_List
         Dim posisi As Integer
         Dim part1 As Integer
         Dim part2 As Integer
-        Dim data As String
-
-        data = ""
 
         If real_data.IndexOf("<contactreplace>") > -1 Then
             status_data = 1

@@ -16,7 +16,7 @@ Partial Public Class QSO_List
         Me.Location = New Point(0, 0)
         Me.DTP_Awal.CustomFormat = QSO_Module.CustomFormat
         Me.DTP_akhir.CustomFormat = QSO_Module.CustomFormat
-        LblInstall.Text = Format((File.GetLastWriteTime("MyLog.exe").ToString("dd-MM-yyyy HH:mm")), "")
+        LblInstall.Text = File.GetLastWriteTime("MyLog.exe").ToString("dd-MM-yyyy HH:mm")
         TxtOperator.Text = QSO_Module.home_call
 
         Timer1.Start()
@@ -164,8 +164,6 @@ Partial Public Class QSO_List
         ' recordcounter is shared with the print routine, so both reset it before use.
         recordcounter = 0
 
-
-        Dim adoRowHeight As Single = 75.0F
         Dim numRows As Integer = lvList.Items.Count
 
 
@@ -205,17 +203,12 @@ Partial Public Class QSO_List
         Dim sStx As String
 
 
-        Dim StrFormat1 As New StringFormat()
-        StrFormat1.Alignment = StringAlignment.Far
-
-
         sw.Write(data)
         sw.WriteLine()
 
         While (numRows > recordcounter)
             str = ""
 
-            Dim adoMode As String = "QSO: "
             ' The first column must hold at least 14 characters, yyyyMMddHHmmss, or Substring
             ' throws and the export stops partway.
             sQSO_Date = lvList.Items(recordcounter).SubItems(0).Text.Substring(0, 8)
@@ -294,7 +287,7 @@ Partial Public Class QSO_List
 
         ' A "v_" file name prefix selects a portrait frame of 160 by 210. Other names get 322 by
         ' 210.
-        iHeight = IIf(Microsoft.VisualBasic.Left(CboPicture.SelectedItem, 2) = "v_", 210, 210)
+        iHeight = 210
         iWidth = IIf(Microsoft.VisualBasic.Left(CboPicture.SelectedItem, 2) = "v_", 160, 322)
 
         PictQSL.Height = iHeight
@@ -461,8 +454,7 @@ Partial Public Class QSO_List
     Private Sub ChkListening_CheckedChanged(sender As Object, e As EventArgs) Handles ChkListening.CheckedChanged
         If ChkListening.Checked = True Then
             Try
-                ' The string is converted to the Integer port 12060 on assignment.
-                SocketNO = "12060"
+                SocketNO = 12060
 
                 receivingUdpClient = New UdpClient(SocketNO)
 
@@ -602,11 +594,9 @@ Partial Public Class QSO_List
         '   -- Print one page in the report
         '      .Graphics holds the paper's surface
         '      .HasMorePages property tells when done
-        Dim rowsPerPage As Single = 75.0F
+        Dim rowsPerPage As Integer = 75
         Dim rowCounter As Single = 0.0F
         Dim textRowsCounter As Integer = 0
-        Dim xpos As Single = ev.MarginBounds.Left
-        Dim ypos As Single = ev.MarginBounds.Top
         Dim textFont As Font
         Dim str As String
         textFont = New Font("Arial", 10)
@@ -616,14 +606,13 @@ Partial Public Class QSO_List
         ' Far alignment makes the x position the right edge, so band, frequency and RST line up on
         ' their right side.
         StrFormat1.Alignment = StringAlignment.Far
-        Dim number As Integer
 
         ' At most 75 records are drawn per page. recordcounter persists across pages and drives
         ' HasMorePages.
         While textRowsCounter < rowsPerPage
             If recordcounter = lvList.Items.Count Then
                 rowCounter = rowCounter + Me.FontHeight
-                ev.Graphics.DrawString("___End Of Report___", Me.Font, Brushes.Black, 300 + number, rowCounter)
+                ev.Graphics.DrawString("___End Of Report___", Me.Font, Brushes.Black, 300, rowCounter)
                 rowCounter = rowCounter + (Me.FontHeight * 3)
 
                 ' Resetting here lets printing from the preview start again from the first record.
@@ -634,41 +623,34 @@ Partial Public Class QSO_List
 
             ev.HasMorePages = True
 
-            str = (recordcounter + 1.ToString())
-            ev.Graphics.DrawString((str.PadLeft(7 - Len(str))) + ".", textFont, Brushes.Black, 20 + number, rowCounter)
+            str = (recordcounter + 1).ToString()
+            ev.Graphics.DrawString((str.PadLeft(7 - Len(str))) + ".", textFont, Brushes.Black, 20, rowCounter)
 
 
             str = lvList.Items(recordcounter).SubItems(3).Text
-            ev.Graphics.DrawString(str, textFont, Brushes.Black, 100 + number, rowCounter, StrFormat1)
+            ev.Graphics.DrawString(str, textFont, Brushes.Black, 100, rowCounter, StrFormat1)
 
             str = lvList.Items(recordcounter).SubItems(4).Text
-            ev.Graphics.DrawString(str, textFont, Brushes.Black, 155 + number, rowCounter, StrFormat1)
+            ev.Graphics.DrawString(str, textFont, Brushes.Black, 155, rowCounter, StrFormat1)
             str = lvList.Items(recordcounter).SubItems(5).Text
-            ev.Graphics.DrawString(str, textFont, Brushes.Black, 160 + number, rowCounter)
+            ev.Graphics.DrawString(str, textFont, Brushes.Black, 160, rowCounter)
 
-            str = str + "          "
             str = lvList.Items(recordcounter).SubItems(0).Text
             ' Rebuilds yyyyMMddHHmmss as dd/MM/yyyy HH:mm:ss. Shorter values throw.
             str = str.Substring(6, 2) + "/" + str.Substring(4, 2) + "/" + str.Substring(0, 4) + " " + str.Substring(8, 2) + ":" + str.Substring(10, 2) + ":" + str.Substring(12, 2)
-            ev.Graphics.DrawString(str, textFont, Brushes.Black, 220 + number, rowCounter)
+            ev.Graphics.DrawString(str, textFont, Brushes.Black, 220, rowCounter)
 
 
             str = lvList.Items(recordcounter).SubItems(1).Text
-            ev.Graphics.DrawString(str, textFont, Brushes.Black, 355 + number, rowCounter)
-
-            str = str
-            str = Microsoft.VisualBasic.Left(str, 13)
+            ev.Graphics.DrawString(str, textFont, Brushes.Black, 355, rowCounter)
 
             str = lvList.Items(recordcounter).SubItems(6).Text
-            ev.Graphics.DrawString(str, textFont, Brushes.Black, 700 + number, rowCounter, StrFormat1)
-
-            str = str + "          "
-            str = Microsoft.VisualBasic.Left(str, 3)
+            ev.Graphics.DrawString(str, textFont, Brushes.Black, 700, rowCounter, StrFormat1)
 
             str = lvList.Items(recordcounter).SubItems(8).Text
-            ev.Graphics.DrawString(str, textFont, Brushes.Black, 765 + number, rowCounter, StrFormat1)
+            ev.Graphics.DrawString(str, textFont, Brushes.Black, 765, rowCounter, StrFormat1)
             str = lvList.Items(recordcounter).SubItems(2).Text
-            ev.Graphics.DrawString(str, textFont, Brushes.Black, 450 + number, rowCounter)
+            ev.Graphics.DrawString(str, textFont, Brushes.Black, 450, rowCounter)
 
 
             rowCounter = rowCounter + Me.FontHeight
@@ -686,21 +668,21 @@ Partial Public Class QSO_List
         ev.Graphics.DrawRectangle(pen, 5, 10, 800, 37)
         ev.Graphics.DrawRectangle(pen1, 5, 78, 800, 1000)
         rowCounter = 15
-        ev.Graphics.DrawString(QSO_Module.my_call & " - Data QSO", New Font(Me.Font.Name, 20, FontStyle.Bold), Brushes.Black, 30 + number, rowCounter)
+        ev.Graphics.DrawString(QSO_Module.my_call & " - Data QSO", New Font(Me.Font.Name, 20, FontStyle.Bold), Brushes.Black, 30, rowCounter)
         rowCounter = 49.0
         If System.IO.File.Exists("ORARI.JPG") Then
             Using logo As Image = Image.FromFile("ORARI.JPG")
-                ev.Graphics.DrawImage(logo, 720 + number, 15, 50, 100)
+                ev.Graphics.DrawImage(logo, 720, 15, 50, 100)
             End Using
         End If
 
-        ev.Graphics.DrawString("Band", textFont, Brushes.Black, 60 + number, rowCounter)
-        ev.Graphics.DrawString("Freq", textFont, Brushes.Black, 115 + number, rowCounter)
-        ev.Graphics.DrawString("Mode", textFont, Brushes.Black, 160 + number, rowCounter)
-        ev.Graphics.DrawString("Date/Time", textFont, Brushes.Black, 220 + number, rowCounter)
-        ev.Graphics.DrawString("Call", textFont, Brushes.Black, 355 + number, rowCounter)
-        ev.Graphics.DrawString("Operator", textFont, Brushes.Black, 450 + number, rowCounter)
-        ev.Graphics.DrawString("RST", textFont, Brushes.Black, 700 + number, rowCounter)
+        ev.Graphics.DrawString("Band", textFont, Brushes.Black, 60, rowCounter)
+        ev.Graphics.DrawString("Freq", textFont, Brushes.Black, 115, rowCounter)
+        ev.Graphics.DrawString("Mode", textFont, Brushes.Black, 160, rowCounter)
+        ev.Graphics.DrawString("Date/Time", textFont, Brushes.Black, 220, rowCounter)
+        ev.Graphics.DrawString("Call", textFont, Brushes.Black, 355, rowCounter)
+        ev.Graphics.DrawString("Operator", textFont, Brushes.Black, 450, rowCounter)
+        ev.Graphics.DrawString("RST", textFont, Brushes.Black, 700, rowCounter)
     End Sub
 
     '-- helper Sub for printing

@@ -31,12 +31,8 @@ Partial Public Class QSO_List
         Dim CPrinterHeight As Single = 55
         Dim LabelTop As Single = 0
         Dim ToprintQty As Integer = 0
-        Dim XStart As Single = ev.MarginBounds.Left
-        Dim YStart As Single = ev.MarginBounds.Top
-        Dim Buff As String
 
         Dim fB As New Font("Arial", 10)
-        Dim LeftCounter As Integer
         LabelTop = 5
 
         If ChkInternet.Checked Then
@@ -109,25 +105,23 @@ Partial Public Class QSO_List
                 ev.HasMorePages = True
             End If
             LabelTop += (FontHeight * 3)
-            Buff = recordcounter + 1.ToString
 
-            ev.Graphics.DrawString(actualcall, fB, Brushes.Black, 30 + LeftCounter, LabelTop)
+            ev.Graphics.DrawString(actualcall, fB, Brushes.Black, 30, LabelTop)
             LabelTop += FontHeight
             ToprintQty += 4
 
             s = lvList.Items(recordcounter).SubItems(3).Text
-            ev.Graphics.DrawString(s, fB, Brushes.Black, 30 + LeftCounter, LabelTop)
+            ev.Graphics.DrawString(s, fB, Brushes.Black, 30, LabelTop)
             LabelTop += FontHeight
             ToprintQty += 1
 
             s = lvList.Items(recordcounter).SubItems(4).Text
-            ev.Graphics.DrawString(s, fB, Brushes.Black, 30 + LeftCounter, LabelTop)
+            ev.Graphics.DrawString(s, fB, Brushes.Black, 30, LabelTop)
             LabelTop += FontHeight
             ToprintQty += 1
 
             s = lvList.Items(recordcounter).SubItems(5).Text
-            ev.Graphics.DrawString(s, fB, Brushes.Black, 30 + LeftCounter, LabelTop)
-            s += "          "
+            ev.Graphics.DrawString(s, fB, Brushes.Black, 30, LabelTop)
 
             LabelTop += FontHeight
             ToprintQty += 1
@@ -135,14 +129,12 @@ Partial Public Class QSO_List
 
             s = lvList.Items(recordcounter).SubItems(0).Text
             s = s.Substring(6, 2) & "/" & s.Substring(4, 2) & "/" & s.Substring(0, 4) & " " & s.Substring(8, 2) & ":" & s.Substring(10, 2) & ":" & s.Substring(12, 2)
-            ev.Graphics.DrawString(s, fB, Brushes.Black, 30 + LeftCounter, LabelTop)
+            ev.Graphics.DrawString(s, fB, Brushes.Black, 30, LabelTop)
             LabelTop += FontHeight
             ToprintQty += 1
 
             s = lvList.Items(recordcounter).SubItems(1).Text
-            ev.Graphics.DrawString(s, fB, Brushes.Black, 30 + LeftCounter, LabelTop)
-            s = s
-            s = Microsoft.VisualBasic.Left(s, 13)
+            ev.Graphics.DrawString(s, fB, Brushes.Black, 30, LabelTop)
             LabelTop += FontHeight
             ToprintQty += 1
 
@@ -167,10 +159,10 @@ Partial Public Class QSO_List
 
         End Try
         Dim backup_time As String
-        backup_time = Format(Now(), "yyyyMMddHHmmss").ToString
+        backup_time = Format(Now(), "yyyyMMddHHmmss")
 
         Dim backup_command As String
-        backup_command = "sqlite3 " & my_call_act & ".QsoLog " & Chr(34) + ".backup '" & directory & "\" & my_call_act & "_Backup\" & my_call_act & ".QsoLog." & backup_time & "'" + Chr(34)
+        backup_command = "sqlite3 " & my_call_act & ".QsoLog " & ControlChars.Quote + ".backup '" & directory & "\" & my_call_act & "_Backup\" & my_call_act & ".QsoLog." & backup_time & "'" + ControlChars.Quote
         Dim p As New Process
 
         p.StartInfo.FileName = "cmd.exe"
@@ -180,7 +172,6 @@ Partial Public Class QSO_List
         p.StartInfo.RedirectStandardOutput = True
         p.Start()
         Dim sw As StreamWriter = p.StandardInput
-        Dim sr As StreamReader = p.StandardOutput
         sw.WriteLine(backup_command)
         sw.Close()
         p.WaitForExit()
@@ -202,12 +193,9 @@ Partial Public Class QSO_List
     Private Sub BtnCreateQSL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCreateQSL.Click
         Dim file_gbr As String
 
-        Dim eQSLCall As String = ""
         Dim fDate As New Font("Arial", 20)
         Dim fCall As New Font("Arial", 12)
         Dim fMode As New Font("Arial", 28)
-        Dim blackBrush As New SolidBrush(Color.Black) ' black brush
-        Dim fOperator As New Font("Arial", 10)
         Dim fAlamat As New Font("Tahoma", 24)
         Dim fAlamat2 As New Font("Tahoma", 20)
 
@@ -298,7 +286,7 @@ Partial Public Class QSO_List
                         G.DrawString(arrLine(i), fAlamat2, brush, 50, tinggitext)
                     Next
                 End If
-                PictHorizontal = IIf(Microsoft.VisualBasic.Left(file_gbr, 2) = "h_", True, False)
+                PictHorizontal = (Microsoft.VisualBasic.Left(file_gbr, 2) = "h_")
                 ImageRight = IIf(Microsoft.VisualBasic.Left(file_gbr, 2) = "v_", 650, 800)
                 ImageTop = IIf(Microsoft.VisualBasic.Left(file_gbr, 2) = "v_", JarakAtasHead, JarakAtasData)
                 emailMessage = "QSL Card for you<BR>"
@@ -347,14 +335,6 @@ Partial Public Class QSO_List
                 Dim vertical As New StringFormat
                 vertical.FormatFlags = StringFormatFlags.DirectionVertical
                 G.DrawString("MyLogApps for " & my_call_act, fCall, brush2, 20, PosisiData - 20, vertical)
-
-                Dim pen As Pen = New Pen(Color.Blue, 20) 'initialize a new Pen and assign a color to it 
-                Dim ir As New Rectangle(ImageRight + 15, PosisiData + 15, 20, 20) ' a new rectangle
-
-                Dim bytes = BitConverter.GetBytes(0.0F) ' Get the bytes for a single precision float
-                Dim mulai = BitConverter.ToSingle(bytes, 0)
-                bytes = BitConverter.GetBytes(360.0F)
-                Dim selesai = BitConverter.ToSingle(bytes, 0)
 
                 emailMessage &= "<BR>This email and picture is generated automatically. <BR>"
                 emailMessage &= "I also post my QSO to most popular internet logbook. <BR>Thank you for nice QSO.<BR>73,<BR><BR><BR>"
@@ -432,16 +412,16 @@ Partial Public Class QSO_List
         Dim dirname As String = directory
         CboPicture.Items.Clear()
         For Each filename As String In System.IO.Directory.GetFiles(dirname, "h_*.JPEG")
-            CboPicture.Items.Add(IO.Path.GetFileNameWithoutExtension(filename & ".JPEG"))
+            CboPicture.Items.Add(IO.Path.GetFileName(filename))
         Next
         For Each filename As String In System.IO.Directory.GetFiles(dirname, "h_*.JPG")
-            CboPicture.Items.Add(IO.Path.GetFileNameWithoutExtension(filename & ".JPG"))
+            CboPicture.Items.Add(IO.Path.GetFileName(filename))
         Next
         For Each filename As String In System.IO.Directory.GetFiles(dirname, "v_*.JPEG")
-            CboPicture.Items.Add(IO.Path.GetFileNameWithoutExtension(filename & ".JPEG"))
+            CboPicture.Items.Add(IO.Path.GetFileName(filename))
         Next
         For Each filename As String In System.IO.Directory.GetFiles(dirname, "v_*.JPG")
-            CboPicture.Items.Add(IO.Path.GetFileNameWithoutExtension(filename & ".JPG"))
+            CboPicture.Items.Add(IO.Path.GetFileName(filename))
         Next
         Return (True)
     End Function
@@ -459,11 +439,8 @@ Partial Public Class QSO_List
         Dim mypass As String
         If File.Exists("MyLog_MailApps.txt") Then
             Dim reader = My.Computer.FileSystem.OpenTextFileReader("MyLog_MailApps.txt")
-            Dim stLine As String
-            stLine = reader.ReadLine()
-            myemail = stLine
-            stLine = reader.ReadLine()
-            mypass = stLine
+            myemail = reader.ReadLine()
+            mypass = reader.ReadLine()
             reader.Close()
         Else
             MsgBox("DISARANKAN untuk membuat email KHUSUS untuk mengirim eQSL Card.")
@@ -474,13 +451,7 @@ Partial Public Class QSO_List
         Dim mailClient As System.Net.Mail.SmtpClient = New Net.Mail.SmtpClient
         ' Create an instance of the smtpclient, make sure you provide your host, username, and password
 
-        ' Load out login info
-        Dim frommail As String = myemail
-        Dim loginname As String = myemail
-        Dim loginlen = frommail.Length
-
-        emailFrom = frommail
-        Dim loginpassword As String = mypass
+        emailFrom = myemail
 
         ' Create the smtpclient host, You are going to be using the Gmail smtp server, it needs to be set up to use ssl if you wish to have the same results I did!
         mailClient.Host = "smtp.gmail.com"
@@ -491,14 +462,13 @@ Partial Public Class QSO_List
             mailClient.UseDefaultCredentials = False
             mailClient.Port = 587  ' // Outgoing External port for Sending email
             mailClient.EnableSsl = True ' // (recommended) transmit your password over an encrypted SSL channel
-            mailClient.Credentials = New System.Net.NetworkCredential(loginname, loginpassword)
-            message = New Net.Mail.MailMessage
+            mailClient.Credentials = New System.Net.NetworkCredential(myemail, mypass)
             ' Set the structure of the message
             message.From = New Net.Mail.MailAddress(emailFrom, "MyLogApps System")
 
             message.ReplyToList.Add(emailFrom)
 
-            message.ReplyToList.Add(loginname)
+            message.ReplyToList.Add(myemail)
 
 
 
@@ -591,9 +561,6 @@ Partial Public Class QSO_List
         Dim reader2 As New StreamReader(dataStream2)
         Dim responseFromServer2 As String = reader2.ReadToEnd()
         response2.Close()
-
-        Dim panjang2 As Integer
-        panjang2 = responseFromServer2.Length
 
 
         RSearch = "<call>"
